@@ -1,0 +1,81 @@
+Public Class frmStarter
+
+    Dim AppPath As String = ""
+    Dim RegPath As String = ""
+    Dim RegKey As String = ""
+    Dim Url As String = ""
+    Dim txNoAssistant As String = "Bitte installieren Sie zuerst die aktuelle Version des Konfigurations-Assistenten"
+    Sub Main()
+        RegKey = "{F59ED935-8F5D-4885-BB4A-D32525FC0500}"
+        Dim sXmlFile As String = "MBA12Setup.xml"
+        Url = basRegistry.read_value(RegistryRoot.CurrentUser, "Software\CALDATEC\SetupAssistant\UpdateUrl")
+        If Url = "" Then
+            Url = "http://update.caldatec.example"
+        End If
+
+        Try
+            RegPath = "Software\Microsoft\Windows\CurrentVersion\Uninstall\"
+            AppPath = basRegistry.read_value(RegistryRoot.LocalMachine, RegPath & RegKey & "\InstallLocation")
+        Catch ex As Exception
+        End Try
+        If AppPath = "" Then
+            Dim sFileDownload As String = Url & "/fileconnect/" & "update.exe"
+            Dim sTmpPath As String = System.IO.Path.GetTempPath
+            Dim sTmp As String = sTmpPath & "\update.exe"
+            My.Computer.Network.DownloadFile(sFileDownload, sTmp)
+            If System.IO.File.Exists(sTmp) Then
+                Shell(sTmp, AppWinStyle.NormalFocus, True)
+            End If
+        End If
+        If System.IO.File.Exists(Application.StartupPath & "\" & "Cfg_Updater.exe") Then
+            Shell(Application.StartupPath & "\" & "Cfg_Updater.exe", AppWinStyle.NormalFocus, True)
+        End If
+        Dim i As Integer = 0
+        Dim sAssFile As String
+        Dim sAppPath As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\CALDATEC\SetupAssistant"
+        'Check if the setup file is in the current directory
+        If System.IO.File.Exists(Application.StartupPath & "\" & sXmlFile) Then
+            sAssFile = Application.StartupPath & "\" & sXmlFile
+        Else
+            sAssFile = sAppPath & "\" & sXmlFile
+        End If
+
+        While True
+            'Check if the setup file exists
+            If System.IO.File.Exists(sAssFile) Then
+                Try
+                    Shell("""" & AppPath & "CALDATEC Config Assistant.exe" & """ " & """" & sAssFile & """", AppWinStyle.NormalFocus)
+                Catch ex As Exception
+
+                End Try
+            Else
+                Dim sFileDownload As String = Url & "/fileconnect/" & sXmlFile
+                Try
+
+                    'Download the setup file
+                    My.Computer.Network.DownloadFile(sFileDownload, sAssFile)
+                Catch ex As Exception
+                    MsgBox(Err.Description, MsgBoxStyle.SystemModal)
+                    Exit While
+                End Try
+                i = i + 1
+
+                If i < 2 Then
+                    Continue While
+                End If
+
+            End If
+            Exit While
+        End While
+        Me.Close()
+        End
+    End Sub
+    Private Sub CreateShortCut(xmlpath As String)
+    End Sub
+
+    Private Sub FrmStarter_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+        Call Main()
+    End Sub
+
+
+End Class
