@@ -8,14 +8,14 @@ Public Class frmStarter
     Sub Main()
         RegKey = "{F59ED935-8F5D-4885-BB4A-D32525FC0500}"
         Dim sXmlFile As String = "MBA12Setup.xml"
-        Url = basRegistry.read_value(RegistryRoot.CurrentUser, "Software\CALDATEC\SetupAssistant\UpdateUrl")
+        Url = basRegistry.read_value(RegistryRoot.CurrentUser, "Software\CALDATEC\SetupAssistant", "", "UpdateUrl")
         If Url = "" Then
             Url = "http://update.caldatec.example"
         End If
 
         Try
             RegPath = "Software\Microsoft\Windows\CurrentVersion\Uninstall\"
-            AppPath = basRegistry.read_value(RegistryRoot.LocalMachine, RegPath & RegKey & "\InstallLocation")
+            AppPath = basRegistry.read_value(RegistryRoot.LocalMachine, RegPath & RegKey, "", "InstallLocation")
         Catch ex As Exception
         End Try
         If AppPath = "" Then
@@ -33,6 +33,7 @@ Public Class frmStarter
         Dim i As Integer = 0
         Dim sAssFile As String
         Dim sAppPath As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\CALDATEC\SetupAssistant"
+        IO.Directory.CreateDirectory(sAppPath)
         'Check if the setup file is in the current directory
         If System.IO.File.Exists(Application.StartupPath & "\" & sXmlFile) Then
             sAssFile = Application.StartupPath & "\" & sXmlFile

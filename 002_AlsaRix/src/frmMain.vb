@@ -463,9 +463,25 @@ SetLanguage:
             r(2) = "Titel"
             Dim item As ListViewItem = ListView1.Items.Add(CType(rowID, String))
             item.SubItems.Add("Titel")
+            item.Tag = RsXml.Tables(0).Rows.Count - 1
         Catch ex As Exception
             MsgBox(txError & ": " & Err.Description)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Removes the selected step's row (its Tag) and list item; the rows after it move up by one,
+    ''' and so do the Tags of their items. The settings row is never removed.
+    ''' </summary>
+    Private Sub ToolStripButton2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton2.Click
+        If ListView1.SelectedItems.Count = 0 Then Exit Sub
+        Dim row As Integer = CType(ListView1.SelectedItems(0).Tag, Integer)
+        If row < 1 Then Exit Sub
+        RsXml.Tables(0).Rows.RemoveAt(row)
+        ListView1.Items.Remove(ListView1.SelectedItems(0))
+        For Each item As ListViewItem In ListView1.Items
+            If item.Tag > row Then item.Tag -= 1
+        Next
     End Sub
 
     Private Sub ToolStripButton5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton5.Click

@@ -17,7 +17,7 @@ Namespace My
         
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()>  _
         Protected Overrides Sub OnCreateMainForm()
-            Me.MainForm = Global.AlsaRix.frmSettings
+            Me.MainForm = Global.AlsaRix.frmMain
         End Sub
     End Class
 End Namespace

@@ -1,0 +1,87 @@
+Imports System.Reflection
+
+''' <summary>
+''' Runs one program in this process, as "mono Tests.exe args" so that the program reads its own
+''' arguments, and answers its dialogs: each message box is noted in the file HOST_LOG as "MSGBOX text" and closed,
+''' InputBoxes (plain Forms) get HOST_INPUT, file dialogs HOST_FILE. HOST_SCRIPT runs once when the first form
+''' shows, and the process ends after it.
+''' </summary>
+Module Host
+
+    Dim WithEvents Watch As New Timer
+    Dim Started As Boolean = False
+
+    Function Run(ByVal args() As String) As Integer
+        Watch.Interval = 200
+        Watch.Start()
+        Dim Program As Assembly = Assembly.LoadFrom(Environment.GetEnvironmentVariable("HOST_PROGRAM"))
+        Program.EntryPoint.Invoke(Nothing, New Object() {args})
+        Return 0
+    End Function
+
+    Sub Say(ByVal Text As String)
+        IO.File.AppendAllText(Environment.GetEnvironmentVariable("HOST_LOG"), Text & vbLf)
+    End Sub
+
+    Function Find(ByVal f As Control, ByVal Name As String) As Control
+        Return f.Controls.Find(Name, True)(0)
+    End Function
+
+    Function Form(ByVal Name As String) As Form
+        For Each f As Form In Application.OpenForms
+            If f.Name = Name Then Return f
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>Lets the program work for the given time.</summary>
+    Sub Wait(ByVal Milliseconds As Integer)
+        Dim Till As Date = Now.AddMilliseconds(Milliseconds)
+        Do While Now < Till
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+    End Sub
+
+    Private Sub Watch_Tick(sender As Object, e As EventArgs) Handles Watch.Tick
+        Dim Forms As New List(Of Form)
+        For Each f As Form In Application.OpenForms
+            Forms.Add(f)
+        Next
+        For Each f As Form In Forms
+            If f.GetType.Name = "MessageBoxForm" Then
+                Dim Text As FieldInfo = f.GetType.GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
+                Say("MSGBOX " & CStr(Text.GetValue(f)))
+                Press(f, If(Environment.GetEnvironmentVariable("HOST_ANSWER") = "No", "No", "OK Yes"))
+            ElseIf f.GetType.Name = "DialogForm" Then
+                Dim Names = f.Controls.OfType(Of ComboBox)().First()
+                Names.Text = Environment.GetEnvironmentVariable("HOST_FILE")
+                Press(f, If(Names.Text = "", "Cancel", "Open Save"))
+            ElseIf f.GetType Is GetType(Form) Then
+                f.Controls.OfType(Of TextBox)().First().Text = Environment.GetEnvironmentVariable("HOST_INPUT")
+                Press(f, "OK")
+            ElseIf f.Visible And Not Started And Environment.GetEnvironmentVariable("HOST_SCRIPT") <> "" Then
+                Started = True
+                Dim Script() As String = Environment.GetEnvironmentVariable("HOST_SCRIPT").Split("."c)
+                Try
+                    GetType(Host).Assembly.GetType("Tests." & Script(0)).GetMethod(Script(1)).Invoke(Nothing, Nothing)
+                Catch ex As Exception
+                    Say("SCRIPT ERROR " & ex.ToString)
+                End Try
+                Say("SCRIPT DONE")
+                Environment.Exit(0)
+            End If
+        Next
+    End Sub
+
+    ''' <summary>Clicks the first button whose caption is one of Captions.</summary>
+    Sub Press(ByVal f As Form, ByVal Captions As String)
+        For Each b As Button In f.Controls.OfType(Of Button)()
+            If Captions.Split(" "c).Contains(b.Text.Replace("&", "")) Then
+                b.PerformClick()
+                Exit Sub
+            End If
+        Next
+    End Sub
+
+End Module
