@@ -14,7 +14,8 @@ Module Host
     Function Run(ByVal args() As String) As Integer
         Watch.Interval = 200
         Watch.Start()
-        Dim Program As Assembly = Assembly.LoadFrom(Environment.GetEnvironmentVariable("HOST_PROGRAM"))
+        ' Loaded by name, so that the tests' own references to the program are the same assembly.
+        Dim Program As Assembly = Assembly.Load(AssemblyName.GetAssemblyName(Environment.GetEnvironmentVariable("HOST_PROGRAM")))
         Program.EntryPoint.Invoke(Nothing, New Object() {args})
         Return 0
     End Function
@@ -54,7 +55,8 @@ Module Host
                 Say("MSGBOX " & CStr(Text.GetValue(f)))
                 Press(f, If(Environment.GetEnvironmentVariable("HOST_ANSWER") = "No", "No", "OK Yes"))
             ElseIf f.GetType.Name = "DialogForm" Then
-                Dim Names = f.Controls.OfType(Of ComboBox)().First()
+                ' The file name box stands above the file type box.
+                Dim Names = f.Controls.OfType(Of ComboBox)().Where(Function(c) c.GetType Is GetType(ComboBox)).OrderBy(Function(c) c.Top).First()
                 Names.Text = Environment.GetEnvironmentVariable("HOST_FILE")
                 Press(f, If(Names.Text = "", "Cancel", "Open Save"))
             ElseIf f.GetType Is GetType(Form) Then
@@ -62,16 +64,36 @@ Module Host
                 Press(f, "OK")
             ElseIf f.Visible And Not Started And Environment.GetEnvironmentVariable("HOST_SCRIPT") <> "" Then
                 Started = True
-                Dim Script() As String = Environment.GetEnvironmentVariable("HOST_SCRIPT").Split("."c)
-                Try
-                    GetType(Host).Assembly.GetType("Tests." & Script(0)).GetMethod(Script(1)).Invoke(Nothing, Nothing)
-                Catch ex As Exception
-                    Say("SCRIPT ERROR " & ex.ToString)
-                End Try
-                Say("SCRIPT DONE")
-                Environment.Exit(0)
+                ' From a timer of its own, so that this one goes on answering dialogs meanwhile.
+                Later(AddressOf RunScript)
             End If
         Next
+    End Sub
+
+    ''' <summary>Runs Action once after half a second, while the script waits in a modal dialog.</summary>
+    Sub Later(ByVal Action As Action)
+        Dim Once As New Timer With {.Interval = 500}
+        AddHandler Once.Tick, Sub()
+                                  Once.Stop()
+                                  Action()
+                              End Sub
+        Once.Start()
+    End Sub
+
+    ''' <summary>Calls the private event handler Name of Target.</summary>
+    Sub Handle(ByVal Target As Object, ByVal Name As String)
+        Target.GetType.GetMethod(Name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Target, New Object() {Nothing, Nothing})
+    End Sub
+
+    Sub RunScript()
+        Dim Script() As String = Environment.GetEnvironmentVariable("HOST_SCRIPT").Split("."c)
+        Try
+            GetType(Host).Assembly.GetType("Tests." & Script(0)).GetMethod(Script(1)).Invoke(Nothing, Nothing)
+        Catch ex As Exception
+            Say("SCRIPT ERROR " & ex.ToString)
+        End Try
+        Say("SCRIPT DONE")
+        Environment.Exit(0)
     End Sub
 
     ''' <summary>Clicks the first button whose caption is one of Captions.</summary>

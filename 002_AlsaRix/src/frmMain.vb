@@ -398,8 +398,9 @@ SetLanguage:
         ' give Maximum 6 and Value 1.
         ProgressBar1.Maximum = Updates + 1
         ProgressBar1.Value = 1
-        ' With one step or none there is nothing to guide, so the process ends here.
-        If ListView1.Items.Count <= 1 Then
+        ' With one step or none there is nothing to guide, so the process ends here; a step file
+        ' that is being edited stays open.
+        If ListView1.Items.Count <= 1 And Not EditMode Then
             MsgBox(txNotValid, vbCritical + vbSystemModal)
             Me.Close()
             End
