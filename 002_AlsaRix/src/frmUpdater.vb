@@ -179,7 +179,8 @@ Public Class frmUpdater
         'All files downloaded
         If Not LastError Then
             Dim startfile As String = ""
-            startfile = Application.StartupPath & "\ANT_Updater.exe"
+            ' Mono takes the folder of a started program from its path, which a backslash hides.
+            startfile = IO.Path.Combine(Application.StartupPath, "ANT_Updater.exe")
             Dim startInfo As New ProcessStartInfo
             startInfo.UseShellExecute = True
             startInfo.WorkingDirectory = Environment.CurrentDirectory
