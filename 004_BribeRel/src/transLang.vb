@@ -322,6 +322,16 @@ Public Class transLang
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Mono makes the grid's columns only when the grid is shown, after GetXmlRecordset marked the
+    ''' meta columns, so they are marked here again.
+    ''' </summary>
+    Private Sub DataGridView1_DataBindingComplete(sender As Object, e As DataGridViewBindingCompleteEventArgs) Handles DataGridView1.DataBindingComplete
+        For I As Integer = 0 To Math.Min(3, DataGridView1.Columns.Count - 1)
+            DataGridView1.Columns(I).ReadOnly = True
+        Next
+    End Sub
+
     Private Sub ReadDialog()
         Dim I As Integer = 0
         With RsXml.Tables(0).Rows(0)
@@ -933,7 +943,7 @@ Public Class transLang
             Dim ColName As String = DataGridView1.Columns(Col).Name
             'Create new column
             NewColumn_Click(Nothing, Nothing)
-            newCol = DataGridView1.Columns.Count - 1
+            newCol = RsXml.Tables(0).Columns.Count - 1
             'find colIdx
             Dim I, ColX As Integer
             For I = 0 To RsXml.Tables(0).Columns.Count - 1

@@ -1,0 +1,139 @@
+Imports Microsoft.Win32
+Imports BribeRel
+
+Public Class TranslationTests
+
+    Shared ReadOnly Lng As String = IO.Path.GetTempPath() & "lngTest.xml"
+
+    Shared Function Field(ByVal Target As Object, ByVal Name As String) As String
+        Return CStr(Target.GetType.GetField(Name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(Target))
+    End Function
+
+    ''' <summary>Sets the German text of the row of Module and Component in the language file.</summary>
+    Shared Sub Translate(ByVal Path As String, ByVal Module_ As String, ByVal Component As String, ByVal Text As String)
+        Dim ds As New DataSet
+        ds.ReadXml(Path)
+        ds.Tables(0).Select("Module = '" & Module_ & "' AND Component = '" & Component & "'")(0)("German") = Text
+        ds.WriteXml(Path, XmlWriteMode.WriteSchema)
+    End Sub
+
+    ''' <summary>
+    ''' Init records the captions and tx fields of a form it does not know and writes the file; on
+    ''' the next start the translated texts show, and a row without a translation keeps its
+    ''' Original. Rows of another module or component are not taken.
+    ''' </summary>
+    Public Shared Sub TestInitRecordsThenTranslates()
+        IO.File.Delete(Lng)
+        Dim First As New AlsaRix.frmMain
+        Dim t As New transLang
+        t.Init(4, First, Lng)
+        Check(IO.File.Exists(Lng), "language file written")
+        Translate(Lng, "frmMain.frmMain", "VA_txFinish", "Konfiguration abgeschlossen")
+        Translate(Lng, "frmMain.Button2", "TX_Button2", "Zurück <")
+        Translate(Lng, "frmMain.CtrlSQL1.Button2", "TX_Button2", "Von Laufwerk")
+        Dim Second As New AlsaRix.frmMain
+        Dim t2 As New transLang
+        t2.Init(4, Second, Lng)
+        Check(Field(Second, "txFinish") = "Konfiguration abgeschlossen", "tx field translated")
+        Check(Second.Button2.Text = "Zurück <", "caption translated: " & Second.Button2.Text)
+        Check(Second.CtrlSQL1.Button2.Text = "Von Laufwerk", "same component of another module")
+        Check(Second.Button1.Text = "> Forward", "Original kept: " & Second.Button1.Text)
+        Check(GetValue(Registry.CurrentUser, "Software\CALDATEC\Translations", "AlsaRix_frmMain") = Lng, "file stored for the form")
+    End Sub
+
+    Shared ReadOnly StepFile As String = Stubs & "/updateserver/fileconnect/MBA12Setup.xml"
+    Shared ReadOnly Other As String = IO.Path.GetTempPath() & "lngOther.xml"
+
+    Shared Function Editor() As transLang
+        Return DirectCast(Form("transLang"), transLang)
+    End Function
+
+    Shared Function Table() As DataTable
+        Return DirectCast(Editor.GetType.GetField("RsXml", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(Editor), DataSet).Tables(0)
+    End Function
+
+    ''' <summary>Another language file that knows "&gt; Forward" in German.</summary>
+    Shared Sub WriteOther()
+        Dim ds As New DataSet("RsXml")
+        Dim t As DataTable = ds.Tables.Add("Dialog")
+        For Each Name As String In {"ID", "Module", "Component", "Original", "German"}
+            t.Columns.Add(Name)
+        Next
+        t.Rows.Add("1", "Language", "", "byCode", "")
+        t.Rows.Add("2", "other.Button", "TX_Button", "> Forward", "> Weiter")
+        ds.WriteXml(Other, XmlWriteMode.WriteSchema)
+    End Sub
+
+    ''' <summary>
+    ''' The editor from the assistant's language button: filter and reset, copy a column, delete
+    ''' a column (meta columns refused), save, display language, own translation, open file.
+    ''' </summary>
+    Public Shared Sub TestTranslationEditor()
+        WriteOther()
+        Dim Output As String = RunProgram("CALDATEC Config Assistant.exe", """" & StepFile & """", "TranslationTests.EditTranslations", Input:="French", File:=Other)
+        Check(Output.Contains("OUT filtered=2 reset=True"), Output)
+        Check(Output.Contains("OUT copied=> Forward"), Output)
+        Check(Output.Contains("MSGBOX Not allowed for this column") And Output.Contains("OUT deleted=False True"), Output)
+        Check(Output.Contains("OUT own=True") And Output.Contains("OUT opened=2"), Output)
+        Check(GetValue(Registry.CurrentUser, "Software\CALDATEC\Translations", "Language") = "4", "display language")
+        Check(GetValue(Registry.CurrentUser, "Software\CALDATEC\Translations", "Width") <> "", "window position kept")
+    End Sub
+
+    Public Shared Sub EditTranslations()
+        Later(Sub()
+                  Dim t As transLang = Editor()
+                  Dim Forward As Integer = Table.Rows.IndexOf(Table.Select("Component = 'TX_Button1' AND Module = 'frmMain.Button1'")(0))
+                  t.ToolStripTextBoxFilter.Text = "> Forward"
+                  t.ToolStripButtonFilter.PerformClick()
+                  Dim Filtered As Integer = t.DataGridView1.Rows.Count
+                  t.ToolStripButtonReset.PerformClick()
+                  Say("OUT filtered=" & Filtered & " reset=" & (t.DataGridView1.Rows.Count = Table.Rows.Count))
+                  t.DataGridView1.CurrentCell = t.DataGridView1.Rows(Forward).Cells(3)
+                  t.btnCopy.PerformClick()
+                  Say("OUT copied=" & Table.Rows(Forward)("French").ToString)
+                  t.DataGridView1.CurrentCell = t.DataGridView1.Rows(Forward).Cells(1)
+                  t.btnDelete.PerformClick()
+                  t.DataGridView1.CurrentCell = t.DataGridView1.Rows(Forward).Cells(4)
+                  t.btnDelete.PerformClick()
+                  Say("OUT deleted=" & Table.Columns.Contains("German") & " " & Table.Columns.Contains("Module"))
+                  t.btnSave.PerformClick()
+                  t.mnuMyLanguage.PerformClick()
+                  t.ComboLanguage.SelectedIndex = 1
+                  t.btLangUpdate.PerformClick()
+                  t.mnuOwnTrans.PerformClick()
+                  Say("OUT own=" & Table.Rows.Count.Equals(t.DataGridView1.Rows.Count))
+                  t.ToolStripButtonOpen.PerformClick()
+                  Say("OUT opened=" & t.DataGridView1.Rows.Count)
+                  t.Close()
+              End Sub)
+        DirectCast(Form("frmMain"), AlsaRix.frmMain).ToolStripButton6.PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' Import: the empty German text of "&gt; Forward" is filled from another file with the same
+    ''' Original, and kept when the editor closes.
+    ''' </summary>
+    Public Shared Sub TestImportFillsMissingTexts()
+        WriteOther()
+        Dim Output As String = RunProgram("CALDATEC Config Assistant.exe", """" & StepFile & """", "TranslationTests.ImportTranslations", File:=Other)
+        Check(Output.Contains("OUT imported=> Weiter"), Output)
+        Check(Output.Contains("MSGBOX Save changed records?"), Output)
+        Check(IO.File.ReadAllText(DataRoot & "/SetupAssistant/lngMain.xml").Contains("&gt; Weiter"), "saved")
+    End Sub
+
+    Public Shared Sub ImportTranslations()
+        Later(Sub()
+                  Later(Sub()
+                            Dim fi As frmImport = DirectCast(Form("frmImport"), frmImport)
+                            fi.ComboColumn.Text = "German"
+                            fi.btnImport.PerformClick()
+                            fi.btnClose.PerformClick()
+                        End Sub)
+                  Editor.ToolStripButtonImport.PerformClick()
+                  Say("OUT imported=" & Table.Select("Component = 'TX_Button1' AND Module = 'frmMain.Button1'")(0)("German").ToString)
+                  Editor.Close()
+              End Sub)
+        DirectCast(Form("frmMain"), AlsaRix.frmMain).ToolStripButton6.PerformClick()
+    End Sub
+
+End Class
