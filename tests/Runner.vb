@@ -19,6 +19,7 @@ Module Runner
         If Environment.GetEnvironmentVariable("HOST_PROGRAM") <> "" Then Return Host.Run(args)
         Dim Filter As String = If(args.Length > 0, args(0), "")
         Dim Server As Process = Process.Start("python3", """" & Stubs & "/update_server.py"" 18080")
+        Dim SqlServer As Process = Process.Start("python3", """" & Stubs & "/sql_server.py"" 14330 lim secret")
         Dim Passed As Integer = 0, Failed As Integer = 0
         For Each t As Type In GetType(Runner).Assembly.GetTypes()
             For Each m As MethodInfo In t.GetMethods(BindingFlags.Public Or BindingFlags.Static)
@@ -35,7 +36,9 @@ Module Runner
             Next
         Next
         Reset()
-        Server.Kill()
+        For Each Stub As Process In {Server, SqlServer}
+            If Not Stub.HasExited Then Stub.Kill()
+        Next
         Console.WriteLine(Passed & " passed, " & Failed & " failed")
         Return If(Failed = 0, 0, 1)
     End Function
