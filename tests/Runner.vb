@@ -10,7 +10,7 @@ Module Runner
 
     Public ReadOnly DataRoot As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "/CALDATEC"
     Public ReadOnly Bin As String = AppDomain.CurrentDomain.BaseDirectory
-    Public ReadOnly Stubs As String = IO.Path.GetFullPath(Bin & "../../../stubs")
+    Public ReadOnly Stubs As String = IO.Path.GetFullPath(Bin & "../../stubs")
     Public ReadOnly UpdateUrl As String = "http://127.0.0.1:18080"
     Public ReadOnly AssistantKey As String = "Software\Microsoft\Windows\CurrentVersion\Uninstall\{F59ED935-8F5D-4885-BB4A-D32525FC0500}"
     Public ReadOnly Uninstall As String = "Software\Microsoft\Windows\CurrentVersion\Uninstall"
