@@ -199,6 +199,8 @@ Public Class frmMain
             End If
             noload = True
         Loop
+        ' A file loaded before left its table and columns; the schema is built anew.
+        RsXml.Reset()
         If RsXml.Tables.Count = 0 Then RsXml.Tables.Add(New DataTable("Config"))
         RsXml.Tables(0).Columns.Add(New DataColumn("ID", Type.GetType("System.Int32")))
         RsXml.Tables(0).Columns.Add(New DataColumn("Control", Type.GetType("System.Int32")))
