@@ -3,13 +3,14 @@ Imports System.Reflection
 ''' <summary>
 ''' Runs one program in this process, as "mono Tests.exe args" so that the program reads its own
 ''' arguments, and answers its dialogs: each message box is noted in the file HOST_LOG as "MSGBOX text" and closed,
-''' InputBoxes (plain Forms) get HOST_INPUT, file dialogs HOST_FILE. HOST_SCRIPT runs once when the first form
-''' shows, and the process ends after it.
+''' InputBoxes (plain Forms) get the answers of HOST_INPUT in turn ("|" between them, the last one repeats), file
+''' dialogs HOST_FILE. HOST_SCRIPT runs once when the first form shows, and the process ends after it.
 ''' </summary>
 Module Host
 
     Dim WithEvents Watch As New Timer
     Dim Started As Boolean = False
+    Dim Inputs As Integer = 0
 
     Function Run(ByVal args() As String) As Integer
         Watch.Interval = 200
@@ -60,7 +61,9 @@ Module Host
                 Names.Text = Environment.GetEnvironmentVariable("HOST_FILE")
                 Press(f, If(Names.Text = "", "Cancel", "Open Save"))
             ElseIf f.GetType Is GetType(Form) Then
-                f.Controls.OfType(Of TextBox)().First().Text = Environment.GetEnvironmentVariable("HOST_INPUT")
+                Dim Answers() As String = Environment.GetEnvironmentVariable("HOST_INPUT").Split("|"c)
+                f.Controls.OfType(Of TextBox)().First().Text = Answers(Math.Min(Inputs, Answers.Length - 1))
+                Inputs += 1
                 Press(f, "OK")
             ElseIf f.Visible And Not Started And Environment.GetEnvironmentVariable("HOST_SCRIPT") <> "" Then
                 Started = True
@@ -70,19 +73,18 @@ Module Host
         Next
     End Sub
 
-    ''' <summary>Runs Action once after half a second, while the script waits in a modal dialog.</summary>
-    Sub Later(ByVal Action As Action)
+    ''' <summary>
+    ''' Runs Action once after half a second, and not before the form named Shown is shown when one is named,
+    ''' while the script waits in a modal dialog.
+    ''' </summary>
+    Sub Later(ByVal Action As Action, Optional ByVal Shown As String = "")
         Dim Once As New Timer With {.Interval = 500}
         AddHandler Once.Tick, Sub()
+                                  If Shown <> "" AndAlso Form(Shown) Is Nothing Then Exit Sub
                                   Once.Stop()
                                   Action()
                               End Sub
         Once.Start()
-    End Sub
-
-    ''' <summary>Calls the private event handler Name of Target.</summary>
-    Sub Handle(ByVal Target As Object, ByVal Name As String)
-        Target.GetType.GetMethod(Name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Target, New Object() {Nothing, Nothing})
     End Sub
 
     Sub RunScript()
@@ -94,6 +96,28 @@ Module Host
         End Try
         Say("SCRIPT DONE")
         Environment.Exit(0)
+    End Sub
+
+    ''' <summary>
+    ''' Clicks the middle of Target, a control, a toolbar or menu item or a list item, Times times with the X
+    ''' server's mouse as a user does (the pointer first moves there), so that a target that is hidden, covered
+    ''' or not where it is drawn is missed; Button 3 is the right button. The program then answers for half a
+    ''' second.
+    ''' </summary>
+    Sub Click(ByVal Target As Object, Optional ByVal Button As Integer = 1, Optional ByVal Times As Integer = 1)
+        Dim Owner As Control = If(TypeOf Target Is ToolStripItem, Target.Owner, If(TypeOf Target Is ListViewItem, Target.ListView, Target))
+        Dim Area As Rectangle = If(Owner Is Target, Target.ClientRectangle, Target.Bounds)
+        Dim At As Point = Owner.PointToScreen(New Point(Area.X + Area.Width \ 2, Area.Y + Area.Height \ 2))
+        Process.Start("xdotool", "mousemove " & At.X & " " & At.Y).WaitForExit()
+        Wait(200)
+        Process.Start("xdotool", "click --repeat " & Times & " " & Button).WaitForExit()
+        Wait(500)
+    End Sub
+
+    ''' <summary>Types Text with the X server's keyboard into the control that has the focus.</summary>
+    Sub TypeText(ByVal Text As String)
+        Process.Start("xdotool", "type """ & Text & """").WaitForExit()
+        Wait(500)
     End Sub
 
     ''' <summary>Clicks the first button whose caption is one of Captions.</summary>

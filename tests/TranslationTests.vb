@@ -65,12 +65,12 @@ Public Class TranslationTests
     End Sub
 
     ''' <summary>
-    ''' The editor from the assistant's language button: filter and reset, copy a column, delete
+    ''' The editor from the assistant's language button in edit mode: filter and reset, copy a column, delete
     ''' a column (meta columns refused), save, display language, own translation, open file.
     ''' </summary>
     Public Shared Sub TestTranslationEditor()
         WriteOther()
-        Dim Output As String = RunProgram("CALDATEC Config Assistant.exe", """" & StepFile & """", "TranslationTests.EditTranslations", Input:="French", File:=Other)
+        Dim Output As String = RunProgram("CALDATEC Config Assistant.exe", """" & StepFile & """", "TranslationTests.EditTranslations", Input:="1|French", File:=Other)
         Check(Output.Contains("OUT filtered=2 reset=True"), Output)
         Check(Output.Contains("OUT copied=> Forward"), Output)
         Check(Output.Contains("MSGBOX Not allowed for this column") And Output.Contains("OUT deleted=False True"), Output)
@@ -80,33 +80,35 @@ Public Class TranslationTests
     End Sub
 
     Public Shared Sub EditTranslations()
-        Later(Sub()
-                  Dim t As transLang = Editor()
-                  Dim Forward As Integer = Table.Rows.IndexOf(Table.Select("Component = 'TX_Button1' AND Module = 'frmMain.Button1'")(0))
-                  t.ToolStripTextBoxFilter.Text = "> Forward"
-                  t.ToolStripButtonFilter.PerformClick()
-                  Dim Filtered As Integer = t.DataGridView1.Rows.Count
-                  t.ToolStripButtonReset.PerformClick()
-                  Say("OUT filtered=" & Filtered & " reset=" & (t.DataGridView1.Rows.Count = Table.Rows.Count))
-                  t.DataGridView1.CurrentCell = t.DataGridView1.Rows(Forward).Cells(3)
-                  t.btnCopy.PerformClick()
-                  Say("OUT copied=" & Table.Rows(Forward)("French").ToString)
-                  t.DataGridView1.CurrentCell = t.DataGridView1.Rows(Forward).Cells(1)
-                  t.btnDelete.PerformClick()
-                  t.DataGridView1.CurrentCell = t.DataGridView1.Rows(Forward).Cells(4)
-                  t.btnDelete.PerformClick()
-                  Say("OUT deleted=" & Table.Columns.Contains("German") & " " & Table.Columns.Contains("Module"))
-                  t.btnSave.PerformClick()
-                  t.mnuMyLanguage.PerformClick()
-                  t.ComboLanguage.SelectedIndex = 1
-                  t.btLangUpdate.PerformClick()
-                  t.mnuOwnTrans.PerformClick()
-                  Say("OUT own=" & Table.Rows.Count.Equals(t.DataGridView1.Rows.Count))
-                  t.ToolStripButtonOpen.PerformClick()
-                  Say("OUT opened=" & t.DataGridView1.Rows.Count)
-                  t.Close()
-              End Sub)
-        DirectCast(Form("frmMain"), AlsaRix.frmMain).ToolStripButton6.PerformClick()
+        InEditor(Sub()
+                     Dim t As transLang = Editor()
+                     Dim Forward As Integer = Table.Rows.IndexOf(Table.Select("Component = 'TX_Button1' AND Module = 'frmMain.Button1'")(0))
+                     Click(t.ToolStripTextBoxFilter)
+                     TypeText("> Forward")
+                     Click(t.ToolStripButtonFilter)
+                     Dim Filtered As Integer = t.DataGridView1.Rows.Count
+                     Click(t.ToolStripButtonReset)
+                     Say("OUT filtered=" & Filtered & " reset=" & (t.DataGridView1.Rows.Count = Table.Rows.Count))
+                     t.DataGridView1.CurrentCell = t.DataGridView1.Rows(Forward).Cells(3)
+                     Click(t.btnCopy)
+                     Say("OUT copied=" & Table.Rows(Forward)("French").ToString)
+                     t.DataGridView1.CurrentCell = t.DataGridView1.Rows(Forward).Cells(1)
+                     Click(t.btnDelete)
+                     t.DataGridView1.CurrentCell = t.DataGridView1.Rows(Forward).Cells(4)
+                     Click(t.btnDelete)
+                     Say("OUT deleted=" & Table.Columns.Contains("German") & " " & Table.Columns.Contains("Module"))
+                     Click(t.btnSave)
+                     Click(t.ExtrasToolStripMenuItem)
+                     Click(t.mnuMyLanguage)
+                     t.ComboLanguage.SelectedIndex = 1
+                     Click(t.btLangUpdate)
+                     Click(t.ExtrasToolStripMenuItem)
+                     Click(t.mnuOwnTrans)
+                     Say("OUT own=" & Table.Rows.Count.Equals(t.DataGridView1.Rows.Count))
+                     Click(t.ToolStripButtonOpen)
+                     Say("OUT opened=" & t.DataGridView1.Rows.Count)
+                     t.Close()
+                 End Sub)
     End Sub
 
     ''' <summary>
@@ -115,25 +117,35 @@ Public Class TranslationTests
     ''' </summary>
     Public Shared Sub TestImportFillsMissingTexts()
         WriteOther()
-        Dim Output As String = RunProgram("CALDATEC Config Assistant.exe", """" & StepFile & """", "TranslationTests.ImportTranslations", File:=Other)
+        Dim Output As String = RunProgram("CALDATEC Config Assistant.exe", """" & StepFile & """", "TranslationTests.ImportTranslations", Input:="1", File:=Other)
         Check(Output.Contains("OUT imported=> Weiter"), Output)
         Check(Output.Contains("MSGBOX Save changed records?"), Output)
         Check(IO.File.ReadAllText(DataRoot & "/SetupAssistant/lngMain.xml").Contains("&gt; Weiter"), "saved")
     End Sub
 
     Public Shared Sub ImportTranslations()
-        Later(Sub()
-                  Later(Sub()
-                            Dim fi As frmImport = DirectCast(Form("frmImport"), frmImport)
-                            fi.ComboColumn.Text = "German"
-                            fi.btnImport.PerformClick()
-                            fi.btnClose.PerformClick()
-                        End Sub)
-                  Editor.ToolStripButtonImport.PerformClick()
-                  Say("OUT imported=" & Table.Select("Component = 'TX_Button1' AND Module = 'frmMain.Button1'")(0)("German").ToString)
-                  Editor.Close()
-              End Sub)
-        DirectCast(Form("frmMain"), AlsaRix.frmMain).ToolStripButton6.PerformClick()
+        InEditor(Sub()
+                     Later(Sub()
+                               Dim fi As frmImport = DirectCast(Form("frmImport"), frmImport)
+                               fi.ComboColumn.Text = "German"
+                               fi.btnImport.PerformClick()
+                               fi.btnClose.PerformClick()
+                           End Sub, "frmImport")
+                     Click(Editor.ToolStripButtonImport)
+                     Say("OUT imported=" & Table.Select("Component = 'TX_Button1' AND Module = 'frmMain.Button1'")(0)("German").ToString)
+                     Editor.Close()
+                 End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Runs Script in the editor, opened with the language button of the edit mode after a right click
+    ''' on the progress bar.
+    ''' </summary>
+    Shared Sub InEditor(ByVal Script As Action)
+        Dim f As AlsaRix.frmMain = DirectCast(Form("frmMain"), AlsaRix.frmMain)
+        Click(f.ProgressBar1, 3)
+        Later(Script, "transLang")
+        Click(f.ToolStripButton6)
     End Sub
 
 End Class

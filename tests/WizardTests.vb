@@ -48,12 +48,12 @@ Public Class WizardTests
     Public Shared Sub WalkSteps()
         Dim f As frmMain = Main()
         SayList()
-        f.Button1.PerformClick()
+        Click(f.Button1)
         Say("OUT forward=" & f.ListView1.SelectedItems(0).Index & " bar=" & f.ProgressBar1.Value)
-        f.Button2.PerformClick()
+        Click(f.Button2)
         Say("OUT backward=" & f.ListView1.SelectedItems(0).Index & " bar=" & f.ProgressBar1.Value)
         For i As Integer = 1 To 3
-            f.Button1.PerformClick()
+            Click(f.Button1)
         Next
     End Sub
 
@@ -112,48 +112,55 @@ Public Class WizardTests
     Public Shared Sub CheckHiddenRow()
         Dim f As frmMain = Main()
         SayList()
-        f.Button1.PerformClick()
+        Click(f.Button1)
         Say("OUT page of row 3=" & f.CtrlDbConfig1.Visible)
     End Sub
 
     ''' <summary>
-    ''' Edit mode from the login: new file, two rows added, the first edited, the second deleted,
-    ''' saved with schema and opened again as it was saved.
+    ''' Edit mode from a right click on the progress bar while a step file is shown: new file (the schema with
+    ''' the settings row only), two rows added, the first edited, the second deleted, saved with schema; then
+    ''' opened, as it was saved, from the login that a start without a step file asks for.
     ''' </summary>
     Public Shared Sub TestEditModeEditsAndSavesStepFile()
         Dim Saved As String = IO.Path.GetTempPath() & "edited_steps.xml"
         IO.File.Delete(Saved)
-        Dim Output As String = RunProgram(Assistant, "", "WizardTests.EditSteps", Input:="1", File:=Saved)
+        Dim Output As String = RunProgram(Assistant, """" & StepFile & """", "WizardTests.EditSteps", Input:="1", File:=Saved)
         Check(Output.Contains("OUT editmode=True"), Output)
+        Check(Output.Contains("OUT new rows=1 items=0 columns=35"), Output)
         Check(Output.Contains("OUT added rows=3 items=2"), Output)
         Check(Output.Contains("OUT edited=Check database"), Output)
         Check(Output.Contains("OUT deleted rows=2 items=1"), Output)
+        Output = RunProgram(Assistant, "", "WizardTests.OpenSteps", Input:="1", File:=Saved)
         Check(Output.Contains("OUT opened rows=2 Check database Int32"), Output)
     End Sub
 
     Public Shared Sub EditSteps()
         Dim f As frmMain = Main()
+        Click(f.ProgressBar1, 3)
         Say("OUT editmode=" & f.ToolStrip0.Visible)
-        f.ToolStripButton4.PerformClick()
-        f.ToolStripButton1.PerformClick()
-        f.ToolStripButton1.PerformClick()
+        Click(f.ToolStripButton4)
+        Say("OUT new rows=" & f.RsXml.Tables(0).Rows.Count & " items=" & f.ListView1.Items.Count & " columns=" & f.RsXml.Tables(0).Columns.Count)
+        Click(f.ToolStripButton1)
+        Click(f.ToolStripButton1)
         Say("OUT added rows=" & f.RsXml.Tables(0).Rows.Count & " items=" & f.ListView1.Items.Count)
-        f.ListView1.Items(0).Selected = True
         Later(Sub()
                   Dim Edit As frmEdit = DirectCast(Form("frmEdit"), frmEdit)
                   For Each r As DataGridViewRow In Edit.DataGridView1.Rows
                       If r.Cells(0).Value = "Description" Then r.Cells(1).Value = "Check database"
                   Next
                   Edit.btOK.PerformClick()
-              End Sub)
-        Handle(f, "ListView1_Edit")
+              End Sub, "frmEdit")
+        Click(f.ListView1.Items(0), Times:=2)
         Say("OUT edited=" & f.ListView1.Items(0).SubItems(1).Text)
-        f.ListView1.Items(1).Selected = True
-        f.ToolStripButton2.PerformClick()
+        Click(f.ListView1.Items(1))
+        Click(f.ToolStripButton2)
         Say("OUT deleted rows=" & f.RsXml.Tables(0).Rows.Count & " items=" & f.ListView1.Items.Count)
-        f.ToolStripButton3.PerformClick()
-        f.ToolStrip0.Visible = True
-        f.ToolStripButton5.PerformClick()
+        Click(f.ToolStripButton3)
+    End Sub
+
+    Public Shared Sub OpenSteps()
+        Dim f As frmMain = Main()
+        Click(f.ToolStripButton5)
         Say("OUT opened rows=" & f.RsXml.Tables(0).Rows.Count & " " & f.RsXml.Tables(0).Rows(1)("Description") & " " & f.RsXml.Tables(0).Columns("Int0").DataType.Name)
     End Sub
 

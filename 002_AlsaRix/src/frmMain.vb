@@ -53,8 +53,12 @@ Public Class frmMain
             StatusStrip1.BackColor = Color.FromArgb(100, StatusStrip1.BackColor)
             Label1.BackColor = Color.FromArgb(100, Label1.BackColor)
             ToolStripStatusLabel1.BackColor = Color.FromArgb(0, ToolStripStatusLabel1.BackColor)
+            ' Mono makes a StatusStrip with an empty label 5 px high, and the progress bar then covers the wizard buttons.
+            StatusStrip1.MinimumSize = New Size(0, 22)
             ToolStrip0.Visible = False
             ToolStrip1.Visible = False
+            ' Mono never maps a toolbar panel that was empty when the form showed, so it is hidden until Login.
+            ToolStripContainer1.TopToolStripPanelVisible = False
             i += 1
             dataPath = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\CALDATEC\SetupAssistant" : Dim dir As New IO.DirectoryInfo(dataPath) : If dir.Exists Then Else dir.Create()
             i += 1
@@ -130,6 +134,7 @@ Public Class frmMain
             Else
                 ToolStrip1.Visible = False
             End If
+            ToolStripContainer1.TopToolStripPanelVisible = True
             ProgressBar1.Visible = False
             ListView1.Enabled = True
             ListView1.LabelEdit = True
@@ -615,6 +620,14 @@ SetLanguage:
             ProgressBar1.Value -= 1
         End If
         Me.Refresh()
+    End Sub
+
+    ''' <summary>
+    ''' Mono does not lay out a toolbar that is shown again, so its buttons kept the places they had
+    ''' while it was hidden (some in its overflow).
+    ''' </summary>
+    Private Sub ToolStrip_VisibleChanged(sender As Object, e As EventArgs) Handles ToolStrip0.VisibleChanged, ToolStrip1.VisibleChanged
+        sender.PerformLayout()
     End Sub
 
     Private Sub ToolStripButton6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton6.Click

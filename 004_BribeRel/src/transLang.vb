@@ -33,6 +33,10 @@ Public Class transLang
     Private Sub frmLanguage_Load(sender As Object, e As EventArgs) Handles Me.Load
         'set load functions - form position
         GetSettings()
+        ' Mono sizes a ToolStripTextBox by its text, so the empty filter box got no width; set before the panel below lays out the toolbars.
+        ToolStripTextBoxFilter.TextBox.MinimumSize = New Size(140, 0)
+        ' Mono sizes TopToolStripPanel as if the MenuStrip shared its row, so it reaches down to the lowest toolbar.
+        ToolStripContainer1.TopToolStripPanel.MinimumSize = New Size(0, ToolStrip1.Bottom)
     End Sub
 
     ''' <summary>
@@ -967,6 +971,7 @@ Public Class transLang
 
     Private Sub mnuMyLanguage_Click(sender As System.Object, e As System.EventArgs) Handles mnuMyLanguage.Click
         ToolStrip2.Visible = True
+        ToolStripContainer1.TopToolStripPanel.MinimumSize = New Size(0, ToolStrip2.Bottom)
     End Sub
 
     Private Sub btLangUpdate_Click(sender As System.Object, e As System.EventArgs) Handles btLangUpdate.Click
