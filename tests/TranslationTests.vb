@@ -52,6 +52,12 @@ Public Class TranslationTests
         Return DirectCast(Editor.GetType.GetField("RsXml", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(Editor), DataSet).Tables(0)
     End Function
 
+    ''' <summary>Whether the grid shows the columns of the table, in its order.</summary>
+    Shared Function SameColumns() As Boolean
+        Return String.Join(",", Editor.DataGridView1.Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.DataPropertyName)) =
+            String.Join(",", Table.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName))
+    End Function
+
     ''' <summary>Another language file that knows "&gt; Forward" in German.</summary>
     Shared Sub WriteOther()
         Dim ds As New DataSet("RsXml")
@@ -65,16 +71,20 @@ Public Class TranslationTests
     End Sub
 
     ''' <summary>
-    ''' The editor from the assistant's language button in edit mode: filter and reset, copy a column, delete
-    ''' a column (meta columns refused), save, display language, own translation, open file.
+    ''' The editor from the assistant's language button in edit mode, with a stored window size: filter and
+    ''' reset, add and copy a column, delete a column (meta columns refused), save, display language, own
+    ''' translation, open file; the grid follows the columns of its table.
     ''' </summary>
     Public Shared Sub TestTranslationEditor()
         WriteOther()
-        Dim Output As String = RunProgram("CALDATEC Config Assistant.exe", """" & StepFile & """", "TranslationTests.EditTranslations", Input:="1|French", File:=Other)
-        Check(Output.Contains("OUT filtered=2 reset=True"), Output)
-        Check(Output.Contains("OUT copied=> Forward"), Output)
-        Check(Output.Contains("MSGBOX Not allowed for this column") And Output.Contains("OUT deleted=False True"), Output)
-        Check(Output.Contains("OUT own=True") And Output.Contains("OUT opened=2"), Output)
+        For Each Stored As String() In {({"PosH", "0"}), ({"PosV", "0"}), ({"Width", "1000"}), ({"Height", "560"})}
+            SetValue(Registry.CurrentUser, "Software\CALDATEC\Translations", Stored(0), Stored(1))
+        Next
+        Dim Output As String = RunProgram("CALDATEC Config Assistant.exe", """" & StepFile & """", "TranslationTests.EditTranslations", Input:="1|French|Italian", File:=Other)
+        Check(Output.Contains("OUT size=1000x560 filtered=2 reset=True"), Output)
+        Check(Output.Contains("OUT added=True copied=> Forward"), Output)
+        Check(Output.Contains("MSGBOX Not allowed for this column") And Output.Contains("OUT deleted=False True True"), Output)
+        Check(Output.Contains("OUT own=True True") And Output.Contains("OUT opened=2"), Output)
         Check(GetValue(Registry.CurrentUser, "Software\CALDATEC\Translations", "Language") = "4", "display language")
         Check(GetValue(Registry.CurrentUser, "Software\CALDATEC\Translations", "Width") <> "", "window position kept")
     End Sub
@@ -88,15 +98,17 @@ Public Class TranslationTests
                      Click(t.ToolStripButtonFilter)
                      Dim Filtered As Integer = t.DataGridView1.Rows.Count
                      Click(t.ToolStripButtonReset)
-                     Say("OUT filtered=" & Filtered & " reset=" & (t.DataGridView1.Rows.Count = Table.Rows.Count))
+                     Say("OUT size=" & t.Width & "x" & t.Height & " filtered=" & Filtered & " reset=" & (t.DataGridView1.Rows.Count = Table.Rows.Count))
+                     Click(t.btnAdd)
+                     Dim Added As Boolean = SameColumns()
                      t.DataGridView1.CurrentCell = t.DataGridView1.Rows(Forward).Cells(3)
                      Click(t.btnCopy)
-                     Say("OUT copied=" & Table.Rows(Forward)("French").ToString)
+                     Say("OUT added=" & Added & " copied=" & Table.Rows(Forward)("Italian").ToString)
                      t.DataGridView1.CurrentCell = t.DataGridView1.Rows(Forward).Cells(1)
                      Click(t.btnDelete)
                      t.DataGridView1.CurrentCell = t.DataGridView1.Rows(Forward).Cells(4)
                      Click(t.btnDelete)
-                     Say("OUT deleted=" & Table.Columns.Contains("German") & " " & Table.Columns.Contains("Module"))
+                     Say("OUT deleted=" & Table.Columns.Contains("German") & " " & Table.Columns.Contains("Module") & " " & SameColumns())
                      Click(t.btnSave)
                      Click(t.ExtrasToolStripMenuItem)
                      Click(t.mnuMyLanguage)
@@ -104,7 +116,7 @@ Public Class TranslationTests
                      Click(t.btLangUpdate)
                      Click(t.ExtrasToolStripMenuItem)
                      Click(t.mnuOwnTrans)
-                     Say("OUT own=" & Table.Rows.Count.Equals(t.DataGridView1.Rows.Count))
+                     Say("OUT own=" & Table.Rows.Count.Equals(t.DataGridView1.Rows.Count) & " " & SameColumns())
                      Click(t.ToolStripButtonOpen)
                      Say("OUT opened=" & t.DataGridView1.Rows.Count)
                      t.Close()

@@ -31,12 +31,14 @@ Public Class transLang
     Public Shared PresetXmlPath As String = ""          'predefined path of translation xml
 
     Private Sub frmLanguage_Load(sender As Object, e As EventArgs) Handles Me.Load
-        'set load functions - form position
-        GetSettings()
-        ' Mono sizes a ToolStripTextBox by its text, so the empty filter box got no width; set before the panel below lays out the toolbars.
+        ' Mono sizes a ToolStripTextBox by its text, so the empty filter box got no width; set before the panel below or a stored size lays out the toolbars.
         ToolStripTextBoxFilter.TextBox.MinimumSize = New Size(140, 0)
         ' Mono sizes TopToolStripPanel as if the MenuStrip shared its row, so it reaches down to the lowest toolbar.
         ToolStripContainer1.TopToolStripPanel.MinimumSize = New Size(0, ToolStrip1.Bottom)
+        ' Mono paints the Transparent StatusStrip black under its black text, so it takes the form's colour.
+        StatusStrip1.BackColor = BackColor
+        'set load functions - form position
+        GetSettings()
     End Sub
 
     ''' <summary>
@@ -297,6 +299,8 @@ Public Class transLang
         ' the grid.
         If dgSource Is Nothing Then Exit Sub
         Try
+            ' Mono's grid keeps its columns, and fails on a shorter table, when dgSource gets another table while it is bound.
+            DataGridView1.DataSource = Nothing
             dgSource.DataSource = RsXml.Tables("Dialog")
             DataGridView1.DataSource = dgSource
 
@@ -334,6 +338,15 @@ Public Class transLang
         For I As Integer = 0 To Math.Min(3, DataGridView1.Columns.Count - 1)
             DataGridView1.Columns(I).ReadOnly = True
         Next
+    End Sub
+
+    ''' <summary>
+    ''' Mono's grid makes its columns anew only when its DataSource is set to another object, not when
+    ''' the table gets or loses a column, so it is bound anew.
+    ''' </summary>
+    Private Sub BindGrid()
+        DataGridView1.DataSource = Nothing
+        DataGridView1.DataSource = dgSource
     End Sub
 
     Private Sub ReadDialog()
@@ -903,6 +916,7 @@ Public Class transLang
         Dim newColumn As New DataColumn(zw)
         newColumn.DataType = Type.GetType("System.String")
         RsXml.Tables(0).Columns.Add(newColumn)
+        BindGrid()
         DataGridView1.Refresh()
 
     End Sub
@@ -930,6 +944,7 @@ Public Class transLang
                     MsgBox(txNotAlowed, vbSystemModal)
                 Else
                     RsXml.Tables(0).Columns.Remove(RsXml.Tables(0).Columns(ColIndex).ColumnName)
+                    BindGrid()
                     DataGridView1.Refresh()
                 End If
             End If
