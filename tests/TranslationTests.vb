@@ -72,8 +72,9 @@ Public Class TranslationTests
 
     ''' <summary>
     ''' The editor from the assistant's language button in edit mode, with a stored window size: filter and
-    ''' reset, add and copy a column, delete a column (meta columns refused), save, display language, own
-    ''' translation, open file; the grid follows the columns of its table.
+    ''' reset, add and copy a column, delete a column (meta columns refused; the next column keeps its text
+    ''' when a cell is in edit mode), save, display language, own translation, open file; the grid follows
+    ''' the columns of its table.
     ''' </summary>
     Public Shared Sub TestTranslationEditor()
         WriteOther()
@@ -83,7 +84,7 @@ Public Class TranslationTests
         Dim Output As String = RunProgram("CALDATEC Config Assistant.exe", """" & StepFile & """", "TranslationTests.EditTranslations", Input:="1|French|Italian", File:=Other)
         Check(Output.Contains("OUT size=1000x560 filtered=2 reset=True"), Output)
         Check(Output.Contains("OUT added=True copied=> Forward"), Output)
-        Check(Output.Contains("MSGBOX Not allowed for this column") And Output.Contains("OUT deleted=False True True"), Output)
+        Check(Output.Contains("MSGBOX Not allowed for this column") And Output.Contains("OUT deleted=False True True Suivant"), Output)
         Check(Output.Contains("OUT own=True True") And Output.Contains("OUT opened=2"), Output)
         Check(GetValue(Registry.CurrentUser, "Software\CALDATEC\Translations", "Language") = "4", "display language")
         Check(GetValue(Registry.CurrentUser, "Software\CALDATEC\Translations", "Width") <> "", "window position kept")
@@ -106,9 +107,12 @@ Public Class TranslationTests
                      Say("OUT added=" & Added & " copied=" & Table.Rows(Forward)("Italian").ToString)
                      t.DataGridView1.CurrentCell = t.DataGridView1.Rows(Forward).Cells(1)
                      Click(t.btnDelete)
+                     Table.Rows(Forward)("French") = "Suivant"
                      t.DataGridView1.CurrentCell = t.DataGridView1.Rows(Forward).Cells(4)
+                     t.DataGridView1.BeginEdit(True)
+                     TypeText("Passwort")
                      Click(t.btnDelete)
-                     Say("OUT deleted=" & Table.Columns.Contains("German") & " " & Table.Columns.Contains("Module") & " " & SameColumns())
+                     Say("OUT deleted=" & Table.Columns.Contains("German") & " " & Table.Columns.Contains("Module") & " " & SameColumns() & " " & Table.Rows(Forward)("French").ToString)
                      Click(t.btnSave)
                      Click(t.ExtrasToolStripMenuItem)
                      Click(t.mnuMyLanguage)

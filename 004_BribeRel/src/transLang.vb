@@ -943,6 +943,8 @@ Public Class transLang
                 If DataGridView1.Columns(Col).ReadOnly = True Then
                     MsgBox(txNotAlowed, vbSystemModal)
                 Else
+                    ' Mono ends a cell's edit into the column that takes the removed column's index, so the edit is ended first.
+                    DataGridView1.EndEdit()
                     RsXml.Tables(0).Columns.Remove(RsXml.Tables(0).Columns(ColIndex).ColumnName)
                     BindGrid()
                     DataGridView1.Refresh()
