@@ -72,9 +72,10 @@ Public Class TranslationTests
 
     ''' <summary>
     ''' The editor from the assistant's language button in edit mode, with a stored window size: filter and
-    ''' reset, add and copy a column, delete a column (meta columns refused; the next column keeps its text
-    ''' when a cell is in edit mode), save, display language, own translation, open file; the grid follows
-    ''' the columns of its table.
+    ''' reset (a * in the filter matches itself), add and copy a column, delete a column (meta columns refused;
+    ''' the next column keeps its text when a cell is in edit mode), save, display language, own translation,
+    ''' open file; the grid follows the columns of its table. A standard file that cannot be read is reported,
+    ''' and the editor opens with a new one.
     ''' </summary>
     Public Shared Sub TestTranslationEditor()
         WriteOther()
@@ -82,12 +83,24 @@ Public Class TranslationTests
             SetValue(Registry.CurrentUser, "Software\CALDATEC\Translations", Stored(0), Stored(1))
         Next
         Dim Output As String = RunProgram("CALDATEC Config Assistant.exe", """" & StepFile & """", "TranslationTests.EditTranslations", Input:="1|French|Italian", File:=Other)
-        Check(Output.Contains("OUT size=1000x560 filtered=2 reset=True"), Output)
+        Check(Output.Contains("OUT size=1000x560 filtered=2 star=0 reset=True"), Output)
         Check(Output.Contains("OUT added=True copied=> Forward"), Output)
         Check(Output.Contains("MSGBOX Not allowed for this column") And Output.Contains("OUT deleted=False True True Suivant"), Output)
         Check(Output.Contains("OUT own=True True") And Output.Contains("OUT opened=2"), Output)
         Check(GetValue(Registry.CurrentUser, "Software\CALDATEC\Translations", "Language") = "4", "display language")
         Check(GetValue(Registry.CurrentUser, "Software\CALDATEC\Translations", "Width") <> "", "window position kept")
+        Dim Broken As String = IO.Path.GetTempPath() & "lngBroken.xml"
+        IO.File.WriteAllText(Broken, "<RsXml><Dialog>")
+        SetValue(Registry.CurrentUser, "Software\CALDATEC\Translations", "xmlPath", Broken)
+        Output = RunProgram("CALDATEC Config Assistant.exe", """" & StepFile & """", "TranslationTests.OpenEditor", Input:="1")
+        Check(Output.Contains("MSGBOX Problems with loading dialoges from xml-file.") And Output.Contains("OUT editor rows=True"), Output)
+    End Sub
+
+    Public Shared Sub OpenEditor()
+        InEditor(Sub()
+                     Say("OUT editor rows=" & (Table.Rows.Count > 1))
+                     Editor.Close()
+                 End Sub)
     End Sub
 
     Public Shared Sub EditTranslations()
@@ -99,7 +112,14 @@ Public Class TranslationTests
                      Click(t.ToolStripButtonFilter)
                      Dim Filtered As Integer = t.DataGridView1.Rows.Count
                      Click(t.ToolStripButtonReset)
-                     Say("OUT size=" & t.Width & "x" & t.Height & " filtered=" & Filtered & " reset=" & (t.DataGridView1.Rows.Count = Table.Rows.Count))
+                     t.ToolStripTextBoxFilter.Text = ""
+                     Click(t.ToolStripTextBoxFilter)
+                     TypeText("For*ward")
+                     Process.Start("xdotool", "key Return").WaitForExit()
+                     Wait(500)
+                     Dim Star As Integer = t.DataGridView1.Rows.Count
+                     Click(t.ToolStripButtonReset)
+                     Say("OUT size=" & t.Width & "x" & t.Height & " filtered=" & Filtered & " star=" & Star & " reset=" & (t.DataGridView1.Rows.Count = Table.Rows.Count))
                      Click(t.btnAdd)
                      Dim Added As Boolean = SameColumns()
                      t.DataGridView1.CurrentCell = t.DataGridView1.Rows(Forward).Cells(3)

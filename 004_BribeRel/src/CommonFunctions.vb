@@ -19,4 +19,12 @@ Public Module CommonFunctions
         End If
     End Function
 
+    ''' <summary>
+    ''' Runs Action on the thread that owns Target's window, the only one that may change its
+    ''' controls; a worker thread waits until it is done. Without a window it runs at once.
+    ''' </summary>
+    Public Sub OnUI(ByVal Target As Control, ByVal Action As MethodInvoker)
+        If Target.InvokeRequired Then Target.Invoke(Action) Else Action()
+    End Sub
+
 End Module

@@ -25,11 +25,11 @@ Module basRegistry
         Try
             Select Case a_enm_RegistryVal
                 Case RegistryRoot.ClassesRoot
-                    Microsoft.Win32.Registry.ClassesRoot.CreateSubKey(a_str_SubKey)
+                    Microsoft.Win32.Registry.ClassesRoot.CreateSubKey(a_str_SubKey).Close()
                 Case RegistryRoot.LocalMachine
-                    Microsoft.Win32.Registry.LocalMachine.CreateSubKey(a_str_SubKey)
+                    Microsoft.Win32.Registry.LocalMachine.CreateSubKey(a_str_SubKey).Close()
                 Case RegistryRoot.CurrentUser
-                    Microsoft.Win32.Registry.CurrentUser.CreateSubKey(a_str_SubKey)
+                    Microsoft.Win32.Registry.CurrentUser.CreateSubKey(a_str_SubKey).Close()
                 Case Else
             End Select
         Catch err_ex As Exception
@@ -55,10 +55,10 @@ Module basRegistry
             Select Case a_enm_RegistryVal
                 Case RegistryRoot.ClassesRoot
                     ObjectValue = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey(GetKeyFromString(a_str_SubKey), False)
-                    ' A missing key returns Nothing here. In the other two branches the call on
-                    ' the missing key throws, and the empty default is returned instead.
+                    ' A missing key returns "" here. In the other two branches the call on the
+                    ' missing key throws, and the empty default is returned the same way.
                     If ObjectValue Is Nothing Then
-                        Return Nothing
+                        Return ""
                     Else
                         ' A missing value name gives the "" default.
                         read_value = CStr(ObjectValue.getvalue(GetSubKeyFromString(a_str_SubKey), ""))

@@ -148,9 +148,11 @@ Public Class transLang
 
         'set translation xml path into registry
         Prog = sender
-        If Registry.CurrentUser.OpenSubKey("Software\CALDATEC\Translations") Is Nothing Then
-            create_Sub_Key(RegistryRoot.CurrentUser, "Software\CALDATEC\Translations")
-        End If
+        Using Key As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\CALDATEC\Translations")
+            If Key Is Nothing Then
+                create_Sub_Key(RegistryRoot.CurrentUser, "Software\CALDATEC\Translations")
+            End If
+        End Using
 
         'get xml file path from registry
         If xmlpath2 <> "" Then xmlPath = xmlpath2
@@ -239,7 +241,7 @@ Public Class transLang
     ''' <summary>
     ''' Builds RsXml.Tables("Dialog"). An existing file is read as is. An empty path or a missing
     ''' file yields a new table with ID, Module, Component, Original and German plus header row 0. A
-    ''' read error is swallowed without building the default table.
+    ''' read error is reported and, as a missing file, yields that table too.
     ''' </summary>
     Private Sub GetXmlRecordset(Optional ByRef XmlFile As String = "")
         'get the xml content from the language xml
@@ -291,6 +293,12 @@ Public Class transLang
 
             Catch ex As Exception
                 'Should not exist
+                If Problems = False Then
+                    MsgBox(txProblems & Err.Description, vbSystemModal)
+                    Problems = True
+                    RsXml.Reset()   'what the failed read left
+                    Continue While
+                End If
             End Try
             Exit While
         End While
@@ -872,8 +880,10 @@ Public Class transLang
     Private Sub Save(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton1.Click
         ' Behandelt das Click-Ereignis der "Daten Speichern"-Schaltfläche (ToolStripButton1).
         SaveSettings()
-        If ChangedSomething = True Then _
-        RsXml.WriteXml(xmlPath, XmlWriteMode.WriteSchema)
+        If ChangedSomething = True Then
+            RsXml.WriteXml(xmlPath, XmlWriteMode.WriteSchema)
+            RsXml.AcceptChanges()   'saved rows don't ask for saving again on closing
+        End If
         ChangedSomething = False    'after writing this will not be considered in the next prog
         If Not (Prog Is Nothing) Then SearchControl(Prog)
     End Sub
@@ -1034,6 +1044,7 @@ Public Class transLang
                 fi.xmlSource = xmlSource
                 'Import missing text elements from other files with the same value
                 fi.ShowDialog()
+                fi.Dispose()
             End If
         Catch ex As Exception
             MsgBox(Err.Description, vbSystemModal)
@@ -1045,10 +1056,10 @@ Public Class transLang
 
     Private Sub SetFilter()
         If ToolStripTextBoxFilter.Text <> "" Then
-            ' Only quotes are escaped; *, % and [ in the input keep their LIKE meaning. For
-            ' example, O'Neil gives "[Module] like '%O''Neil%' or [Component] like '%O''Neil%'
-            ' ..." over every string column; ID is Int32 and left out.
-            Dim filterStr As String = "%" & Replace(ToolStripTextBoxFilter.Text, "'", "''") & "%"
+            ' Quotes are doubled, and *, %, [ and ] are put in brackets so that they match
+            ' themselves. For example, O'Neil gives "[Module] like '%O''Neil%' or [Component] like
+            ' '%O''Neil%' ..." over every string column; ID is Int32 and left out.
+            Dim filterStr As String = "%" & Replace(System.Text.RegularExpressions.Regex.Replace(ToolStripTextBoxFilter.Text, "[\[\]*%]", "[$0]"), "'", "''") & "%"
             Dim SQLfilter As String = ""
             Dim first As Integer = 0
 
