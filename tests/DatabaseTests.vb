@@ -15,7 +15,7 @@ Public Class DatabaseTests
         For i As Integer = 1 To Main.CtrlSQL1.CheckedListBox1.Items.Count - 1
             Items.Add(Main.CtrlSQL1.CheckedListBox1.Items(i).ToString & ":" & Main.CtrlSQL1.CheckedListBox1.GetItemChecked(i))
         Next
-        Say("OUT check=" & String.Join(",", Items) & " state=" & Main.CtrlSQL1.Label3.Text)
+        Say("OUT check=" & String.Join(",", Items) & " state=" & Main.CtrlSQL1.Label3.Text & " wait=" & (Main.Cursor = Cursors.WaitCursor))
     End Sub
 
     Shared Function CheckWith(ByVal Values As String) As String
@@ -27,10 +27,19 @@ Public Class DatabaseTests
 
     ''' <summary>
     ''' The database check: SQL with the server stand-in reachable, the same with a login it
-    ''' refuses, and MDB, whose connection Mono cannot open.
+    ''' refuses, and MDB, whose connection Mono cannot open. No stored version counts as none, and
+    ''' a step without Int3 (MDB offered in a 64-bit process) is checked to the end.
     ''' </summary>
     Public Shared Sub TestDatabaseCheck()
-        Dim Output As String = CheckWith("dbVersion=SQL|sqlserver=127.0.0.1,14330|sqlpath=/data|SQLConnString=Data Source=127.0.0.1,14330;Initial Catalog=dbLIM;User ID=lim;Password=secret;Connection Timeout=5")
+        Dim Output As String = CheckWith("dbpath=/data/missing.mdb")
+        Check(Output.Contains("OUT check=Registry DbVersion = :False,Registry DbVersion = :False,MDB Configuration:True,MDB Connection:False state=Database must be configured"), Output)
+        Dim NoInt3 As New DataSet
+        NoInt3.ReadXml(StepFile)
+        NoInt3.Tables(0).Rows(2)("Int3") = DBNull.Value
+        NoInt3.WriteXml(IO.Path.GetTempPath() & "steps_noint3.xml", XmlWriteMode.WriteSchema)
+        Output = RunProgram("CALDATEC Config Assistant.exe", """" & IO.Path.GetTempPath() & "steps_noint3.xml""", "DatabaseTests.SayCheck")
+        Check(Output.Contains("state=Database must be configured wait=False"), Output)
+        Output = CheckWith("dbVersion=SQL|sqlserver=127.0.0.1,14330|sqlpath=/data|SQLConnString=Data Source=127.0.0.1,14330;Initial Catalog=dbLIM;User ID=lim;Password=secret;Connection Timeout=5")
         Check(Output.Contains("OUT check=Registry DbVersion = SQL:True,SQL Configuration:True,SQL Connection:True state=Database ready"), Output)
         Output = CheckWith("SQLConnString=Data Source=127.0.0.1,14330;Initial Catalog=dbLIM;User ID=lim;Password=wrong;Connection Timeout=5")
         Check(Output.Contains("SQL Connection:False state=Database must be configured"), Output)
@@ -85,12 +94,13 @@ Public Class DatabaseTests
 
     ''' <summary>
     ''' SQL-Server setup online: the zip is downloaded from the update server, unpacked and its
-    ''' setup.exe run.
+    ''' setup.exe run. Escape while a file of a folder in the zip is unpacked leaves no part of it.
     ''' </summary>
     Public Shared Sub TestSqlSetupFromUpdateServer()
         SetValue(Registry.CurrentUser, "Software\CALDATEC\SetupAssistant", "UpdateUrl", UpdateUrl)
-        RunProgram("CALDATEC Config Assistant.exe", """" & StepFile & """ /auto 1", "DatabaseTests.SetupOnline")
+        Dim Output As String = RunProgram("CALDATEC Config Assistant.exe", """" & StepFile & """ /auto 1", "DatabaseTests.SetupOnline")
         Check(IO.File.Exists(DataRoot & "/UpdateTemp/SQLServerSetup/setup.exe.log"), "setup ran")
+        Check(Output.Contains("OUT escaped part=False"), Output)
     End Sub
 
     Public Shared Sub SetupOnline()
@@ -101,6 +111,24 @@ Public Class DatabaseTests
               End Sub)
         Main.CtrlDbConfig1.RadioSQL.Checked = True
         Main.CtrlDbConfig1.Button1.PerformClick()
+        EscapeUnzip()
+    End Sub
+
+    Shared Sub EscapeUnzip()
+        Dim Zip As String = IO.Path.GetTempPath() & "big_setup.zip"
+        Using z As New ICSharpCode.SharpZipLib.Zip.ZipOutputStream(IO.File.Create(Zip))
+            z.PutNextEntry(New ICSharpCode.SharpZipLib.Zip.ZipEntry("setup/big.bin"))
+            Dim Zeros(1048575) As Byte
+            For i As Integer = 1 To 64
+                z.Write(Zeros, 0, Zeros.Length)
+            Next
+        End Using
+        ' Escape is clicked as soon as the file is begun, at its top, as the form is lower than its button without a window manager.
+        Dim Part As String = DataRoot & "/UpdateTemp/big_setup/setup/big.bin"
+        Dim Unzip As frmUnzip = AlsaRix.My.MyProject.Forms.frmUnzip
+        Process.Start("sh", "-c ""until [ -e '" & Part & "' ]; do sleep 0.05; done; xdotool search --onlyvisible --name '^Escape$' mousemove --window %1 33 5 click 1""")
+        Unzip.ExtractArchive(Zip, DataRoot & "/UpdateTemp/big_setup")
+        Say("OUT escaped part=" & IO.File.Exists(Part))
     End Sub
 
 End Class

@@ -65,7 +65,8 @@ Public Class UpdateTests
 
     ''' <summary>
     ''' Install online: frmUpdater downloads FileContent.xml, UpdateInfo.ini and the listed files
-    ''' from the update server, marks them, and starts ANT_Updater.exe, which copies them into place.
+    ''' from the update server, marks them on its window's thread, and starts ANT_Updater.exe, which
+    ''' copies them into place. A file list that is no XML, as a server's error page, is reported.
     ''' </summary>
     Public Shared Sub TestOnlineUpdateDownloadsAndCopies()
         Install("1.0.0")
@@ -79,9 +80,26 @@ Public Class UpdateTests
         Check(IO.File.ReadAllText(App & "readme.txt").StartsWith("Readme of version 1.1.0"), "readme copied")
         Check(IO.File.Exists(DataRoot & "/LIM12/lim.dat"), "D$ file in the data folder")
         Check(GetValue(Registry.LocalMachine, AssistantKey, "DisplayVersion") = "1.1.0", "DisplayVersion")
+        Check(Output.Contains("OUT closable on the window's thread=True"), Output)
+        Dim ErrorPage As String = IO.Path.GetTempPath() & "error_server/"
+        IO.Directory.CreateDirectory(ErrorPage & "fileconnect/LIM12")
+        IO.File.WriteAllText(ErrorPage & "fileconnect/LIM12/FileContent.xml", "Internal Server Error")
+        Dim Server As Process = Process.Start("python3", "-m http.server 18081 --bind 127.0.0.1 --directory """ & ErrorPage & """")
+        SetValue(Registry.CurrentUser, "Software\CALDATEC\SetupAssistant", "UpdateUrl", "http://127.0.0.1:18081")
+        Threading.Thread.Sleep(1000)
+        Output = RunProgram("CALDATEC Config Assistant.exe", """" & StepFile & """", "UpdateTests.UpdateFromErrorPage", Seconds:=30)
+        Server.Kill()
+        Check(Output.Contains("MSGBOX Closed with errors") And Output.Contains("OUT updater closed"), Output)
+    End Sub
+
+    Public Shared Sub UpdateFromErrorPage()
+        Page().Button3.PerformClick()
+        Say("OUT updater closed")
     End Sub
 
     Public Shared Sub UpdateOnline()
+        Dim Updating As frmUpdater = AlsaRix.My.MyProject.Forms.frmUpdater
+        AddHandler Updating.ButtonClose.EnabledChanged, Sub() Say("OUT closable on the window's thread=" & Not Updating.InvokeRequired)
         Later(Sub()
                   Dim Updater As frmUpdater = DirectCast(Form("frmUpdater"), frmUpdater)
                   Dim Till As Date = Now.AddSeconds(40)

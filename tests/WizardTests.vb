@@ -34,8 +34,8 @@ Public Class WizardTests
     End Sub
 
     ''' <summary>
-    ''' Forward and Backward move through the steps with the progress bar; Forward on the last step
-    ''' shows the finish message.
+    ''' Forward and Backward move through the steps with the progress bar, also back from a step
+    ''' chosen in the list; Forward on the last step shows the finish message.
     ''' </summary>
     Public Shared Sub TestWizardForwardAndBackward()
         Install("1.0.0")
@@ -43,6 +43,14 @@ Public Class WizardTests
         Check(Output.Contains("OUT list=1:0:1,2:2:2,3:2:3"), Output)
         Check(Output.Contains("OUT forward=1 bar=2") And Output.Contains("OUT backward=0 bar=1"), Output)
         Check(Output.Contains("MSGBOX Configuration completed"), Output)
+        Dim FourSteps As String = Steps(Sub(t)
+                                            Dim r As DataRow = t.NewRow()
+                                            r.ItemArray = t.Rows(3).ItemArray
+                                            r("ID") = 4
+                                            t.Rows.Add(r)
+                                        End Sub)
+        Output = RunProgram(Assistant, """" & FourSteps & """", "WizardTests.BackFromChosenStep")
+        Check(Output.Contains("OUT back=0 bar=0") And Not Output.Contains("TIMEOUT"), Output)
     End Sub
 
     Public Shared Sub WalkSteps()
@@ -55,6 +63,16 @@ Public Class WizardTests
         For i As Integer = 1 To 3
             Click(f.Button1)
         Next
+    End Sub
+
+    Public Shared Sub BackFromChosenStep()
+        Dim f As frmMain = Main()
+        Click(f.Button1)
+        Click(f.ListView1.Items(3))
+        For i As Integer = 1 To 3
+            Click(f.Button2)
+        Next
+        Say("OUT back=" & f.ListView1.SelectedItems(0).Index & " bar=" & f.ProgressBar1.Value)
     End Sub
 
     Public Shared Sub TestAutoSelectsListPosition()

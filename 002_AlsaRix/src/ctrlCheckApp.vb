@@ -31,8 +31,8 @@ Public Class ctrlCheckApp
         Dim installedVersion As String = basUpdate.GetAppVersion(RegKey)
         frmMain.MainVersion = installedVersion
         frmMain.MainAppPath = read_value(RegistryRoot.LocalMachine, RegPath & RegKey & "\InstallLocation")
-        ' The same text comparison as the state icons of frmMain.ListRefresh.
-        Dim Current As Boolean = installedVersion <> "" And Not (Expected > installedVersion)
+        ' The same comparison as the state icons of frmMain.ListRefresh.
+        Dim Current As Boolean = installedVersion <> "" And Not basUpdate.IsOlderVersion(installedVersion, Expected)
         CheckedListBox1.Items.Add("Installed version = " & installedVersion, installedVersion <> "")
         CheckedListBox1.Items.Add("Required version = " & Expected, Current)
         If Current Then

@@ -98,7 +98,7 @@ Public Class ctrlDbConfig
     ''' </summary>
     Public Function DownloadSQL() As String
         Dim UpdateUrl As String = read_value(RegistryRoot.CurrentUser, "Software\CALDATEC\SetupAssistant\UpdateUrl")
-        If UpdateUrl = "" Then UpdateUrl = "http://update.example"
+        If UpdateUrl = "" Then UpdateUrl = "https://update.example"
         Dim TmpPfad As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\CALDATEC\UpdateTemp\"
         IO.Directory.CreateDirectory(TmpPfad)
         Dim Down As New WebDownloader.frmDownload

@@ -38,6 +38,7 @@ Public Class ctrlSQL
             TextBox1.Text = frmMain.RsXml.Tables(0).Rows(ARow).Item(5)
 
         Else
+            frmMain.Cursor = Cursors.Default
             Return
         End If
 
@@ -90,11 +91,12 @@ Public Class ctrlSQL
                 End Try
             End If
 
-            ' Reached when the ini file is absent, unreadable or has no dbVersion.
+            ' Reached when the ini file is absent, unreadable or has no dbVersion; an empty
+            ' version is not counted.
             If DbVersion = "" Then
                 DbVersion = regdbVersion
-                CheckedListBox1.Items.Add("Registry DbVersion = " & regdbVersion, True)
-                ItemCount += 1
+                CheckedListBox1.Items.Add("Registry DbVersion = " & regdbVersion, DbVersion <> "")
+                If DbVersion <> "" Then ItemCount += 1
             End If
             ' Copies an ini-only version into the registry so later reads find it there.
             If regdbVersion = "" And DbVersion <> "" Then
@@ -125,12 +127,12 @@ Public Class ctrlSQL
                 Refresh()
                 Dim SqlConnection1 As New SqlClient.SqlConnection
                 ' A stored connection string takes precedence; otherwise one is built from the
-                ' server name with a 10 second timeout.
+                ' server name and the login of the program's settings, with a 10 second timeout.
                 If sqlconnString <> "" Then
                     SqlConnection1.ConnectionString = sqlconnString
 
                 Else
-                    SqlConnection1.ConnectionString = "Data Source=" & Sqlserver & ";Initial Catalog=dbLIM; user id=SA; password=YOUR_SQL_PASSWORD" & "; connection timeout=10"
+                    SqlConnection1.ConnectionString = "Data Source=" & Sqlserver & ";Initial Catalog=dbLIM; " & System.Configuration.ConfigurationManager.AppSettings("SqlLogin") & "; connection timeout=10"
                 End If
 
                 ' Opening and closing only proves the database is reachable; nothing is queried.
@@ -145,7 +147,7 @@ Public Class ctrlSQL
                 ' both attempts throw.
                 Try
                     Dim SqlConnection1 As New SqlClient.SqlConnection
-                    SqlConnection1.ConnectionString = "Data Source=" & Sqlserver & ";Initial Catalog=dbLIM; user id=SA; password=YOUR_FALLBACK_SQL_PASSWORD" & "; connection timeout=10"
+                    SqlConnection1.ConnectionString = "Data Source=" & Sqlserver & ";Initial Catalog=dbLIM; " & System.Configuration.ConfigurationManager.AppSettings("SqlFallbackLogin") & "; connection timeout=10"
                     SqlConnection1.Open()
                     SqlConnection1.Close()
                     SqlConnect = True
@@ -168,7 +170,7 @@ Public Class ctrlSQL
                 End If
                 Refresh()
                 Dim DbConnection As New OleDb.OleDbConnection
-                DbConnection.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DbPath & "; Jet OLEDB:Database Password=YOUR_MDB_PASSWORD"
+                DbConnection.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DbPath & "; Jet OLEDB:Database Password=" & System.Configuration.ConfigurationManager.AppSettings("MdbPassword")
 
                 DbConnection.Open()
                 DbConnection.Close()
@@ -227,7 +229,7 @@ Public Class ctrlSQL
             Installed = True
             ' The Jet 4.0 provider is 32-bit only, so in a 64-bit process the MDB option is shown
             ' only when column 18 is 1.
-            If Item64bit = False Or frmMain.RsXml.Tables(0).Rows(ARow).Item(18) = 1 Then
+            If Item64bit = False OrElse frmMain.RsXml.Tables(0).Rows(ARow).Item(18).ToString = "1" Then
                 Dim XX As DataRow = frmMain.RsXml.Tables(0).Rows(ARow)
 
                 Button3.Visible = True
@@ -243,7 +245,7 @@ Public Class ctrlSQL
             Button3.Visible = True
         Else
             Installed = False
-            If Item64bit = False Or frmMain.RsXml.Tables(0).Rows(ARow).Item(18) = 1 Then
+            If Item64bit = False OrElse frmMain.RsXml.Tables(0).Rows(ARow).Item(18).ToString = "1" Then
                 Button3.Visible = True
 
             Else

@@ -273,7 +273,8 @@ SetLanguage:
         Catch ex As Exception
 
         End Try
-        ' These columns are added on every load, not only the first.
+        ' The columns of an earlier load go first, so that every load shows the two columns once.
+        ListView1.Columns.Clear()
         ListView1.Columns.Add(txNo, 40)
         ListView1.Columns.Add(txDescription, 150, HorizontalAlignment.Left)
         ListRefresh()
@@ -378,10 +379,10 @@ SetLanguage:
                     If regKey <> "" Then
                         Dim installedVersion As String = basUpdate.GetAppVersion(regKey)
 
-                        ' Char2 is the expected version and is compared as text with the registry
-                        ' DisplayVersion. ImageIndex 1 (warning) means older, 3 means not
-                        ' installed, 0 means current, and 2 means the step has no key.
-                        If installedVersion <> "" And RsXml.Tables(0).Rows(i)(7) > installedVersion Then
+                        ' Char2 is the expected version and is compared with the registry
+                        ' DisplayVersion by IsOlderVersion. ImageIndex 1 (warning) means older, 3 means
+                        ' not installed, 0 means current, and 2 means the step has no key.
+                        If installedVersion <> "" And basUpdate.IsOlderVersion(installedVersion, RsXml.Tables(0).Rows(i)(7).ToString) Then
                             item.ImageIndex = 1
                         ElseIf installedVersion = "" Then
                             item.ImageIndex = 3
@@ -616,7 +617,8 @@ SetLanguage:
         If ListView1.SelectedItems(0).Index < 1 Then Button2.Enabled = False
         If ProgressBar1.Value = ProgressBar1.Maximum Then
             ProgressBar1.Value -= 2
-        Else
+        ElseIf ProgressBar1.Value > ProgressBar1.Minimum Then
+            ' A step chosen in the list moves the selection, not the bar, so the bar can be empty already.
             ProgressBar1.Value -= 1
         End If
         Me.Refresh()

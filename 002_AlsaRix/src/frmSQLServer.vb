@@ -14,6 +14,7 @@ Public Class frmSQLServer
             Dim regKey As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Microsoft SQL Server")
             'read machine name (key is instance name)
             Dim lst As String() = regKey.GetValue("InstalledInstances")
+            regKey.Close()
             ComboBox1.Items.Clear()
             If lst.Length > 0 Then
                 For Each lname In lst

@@ -31,7 +31,6 @@ Public Class frmUnzip
         Thread.Sleep(2000)
         Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.Close()
-        File.Delete(Me.CurrentFolder & "\" & Me.CurrentFile)
     End Sub
 
     Private Sub frmUnzip_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -87,6 +86,7 @@ Public Class frmUnzip
             Me.Show()
             Me.BringToFront()
             ProgressBar1.Maximum = TotalSize
+            s.Close()
             s = New ICSharpCode.SharpZipLib.Zip.ZipInputStream(New FileStream(zipFilename, FileMode.Open, FileAccess.Read))
             TEntry = s.GetNextEntry()
 
@@ -127,6 +127,8 @@ Public Class frmUnzip
                         End If
                     Loop
                     OutFileStream.Close()
+                    ' Escape runs while this file is still open, so its part is deleted here once closed.
+                    If OnGo = False Then File.Delete(entryPath)
                 End If
                 'Get the next entry in the zip file.
                 If OnGo = False Then
@@ -145,6 +147,9 @@ Public Class frmUnzip
             If Not OutFileStream Is Nothing Then OutFileStream.Close()
 
         Catch ex As Exception
+            If Not s Is Nothing Then s.Close()
+            If Not OutFileStream Is Nothing Then OutFileStream.Close()
+            MsgBox("Error: " & Err.Description, vbSystemModal)
             Me.Close()
             Exit Sub
         End Try

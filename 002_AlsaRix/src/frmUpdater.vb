@@ -39,8 +39,14 @@ Public Class frmUpdater
         If diag Then MsgBox(RegKey, MsgBoxStyle.SystemModal)
         AppPath = read_value(RegistryRoot.LocalMachine, RegPath & RegKey & "\InstallLocation") 'RegKey == Productcode like '{F59ED935-8F5D-4885-BB4A-D32525FC0500}      
         If AppPath = "" Then
-            Dim Fi As New FileInfo(read_value(RegistryRoot.LocalMachine, RegPath & RegKey & "\Readme"))
-            AppPath = Fi.DirectoryName & "\"
+            Try
+                Dim Fi As New FileInfo(read_value(RegistryRoot.LocalMachine, RegPath & RegKey & "\Readme"))
+                AppPath = Fi.DirectoryName & "\"
+            Catch ex As Exception
+                OnUI(Me, Sub() MsgBox(txErr & ": " & ex.Message, MsgBoxStyle.SystemModal))
+                OnUI(Me, AddressOf EscapeMe)
+                Exit Sub
+            End Try
         End If
         If diag Then MsgBox(AppPath, MsgBoxStyle.SystemModal)
         'get the data path if a datadirectory exits
@@ -49,7 +55,7 @@ Public Class frmUpdater
         If xVersion = "" Then xVersion = PreX
         'Get the url from registry, could be set for testing
         UpdateUrl = read_value(RegistryRoot.CurrentUser, "Software\CALDATEC\SetupAssistant\UpdateUrl")
-        If UpdateUrl = "" Then UpdateUrl = "http://update.example"
+        If UpdateUrl = "" Then UpdateUrl = "https://update.example"
         DwnldPath = UpdateUrl & "/fileconnect/" & xVersion & "/"
         If diag Then MsgBox(DwnldPath, MsgBoxStyle.SystemModal)
         'download xml and updateinfo.ini
@@ -76,12 +82,19 @@ Public Class frmUpdater
             End If
             'load the xml file content
             Dim xmlFi As String = TmpPfad & "FileContent.xml"
-            RsXml.ReadXml(xmlFi)
-            LoadListview()
+            Try
+                RsXml.ReadXml(xmlFi)
+                OnUI(Me, AddressOf LoadListview)
+            Catch ex As Exception
+                OnUI(Me, Sub() MsgBox(txErr & ": " & ex.Message, MsgBoxStyle.SystemModal))
+                OnUI(Me, AddressOf EscapeMe)
+                Exit Sub
+            End Try
             DoUpdate(DataPath)
         Else
-            MsgBox(txErr & ": " & Err.Description, MsgBoxStyle.SystemModal)
-            EscapeMe()
+            Dim Description As String = Err.Description
+            OnUI(Me, Sub() MsgBox(txErr & ": " & Description, MsgBoxStyle.SystemModal))
+            OnUI(Me, AddressOf EscapeMe)
         End If
     End Sub
     Dim downloader As WebDownloader.frmDownload
@@ -92,7 +105,7 @@ Public Class frmUpdater
         Dim count As Integer = 0
         Dim force As Boolean = False
         Try
-            ToolStripStatusLabel1.Text = txStatus2
+            OnUI(Me, Sub() ToolStripStatusLabel1.Text = txStatus2)
             For Each dr As DataRow In RsXml.Tables(0).Rows
                 Chk = False
                 Dim DwnldFi As String = DwnldPath & Replace(dr.Item("Filename"), "\", "/")
@@ -142,13 +155,13 @@ Public Class frmUpdater
                         End If
                         If Not File.Exists(UpdateFi) Then
                             LastError = True
-                            ListView1.Items(count).StateImageIndex = 1
+                            OnUI(Me, Sub() ListView1.Items(count).StateImageIndex = 1)
                         Else
-                            ListView1.Items(count).StateImageIndex = 0
-                            ListView1.Items(count).EnsureVisible()
+                            OnUI(Me, Sub() ListView1.Items(count).StateImageIndex = 0)
+                            OnUI(Me, Sub() ListView1.Items(count).EnsureVisible())
                         End If
                     Else
-                        ListView1.Items(count).StateImageIndex = 2
+                        OnUI(Me, Sub() ListView1.Items(count).StateImageIndex = 2)
                     End If
                 Else
                     If Not File.Exists(UpdateFi) Then
@@ -156,13 +169,13 @@ Public Class frmUpdater
                     End If
                     If Not File.Exists(UpdateFi) Then
                         LastError = True
-                        ListView1.Items(count).StateImageIndex = 1
+                        OnUI(Me, Sub() ListView1.Items(count).StateImageIndex = 1)
                     Else
-                        ListView1.Items(count).StateImageIndex = 0
-                        ListView1.Items(count).EnsureVisible()
+                        OnUI(Me, Sub() ListView1.Items(count).StateImageIndex = 0)
+                        OnUI(Me, Sub() ListView1.Items(count).EnsureVisible())
                     End If
                 End If
-                ListView1.Refresh()
+                OnUI(Me, Sub() ListView1.Refresh())
                 If downloader.DialogResult = DialogResult.Cancel Then
                     LastError = True
                     Exit For
@@ -171,10 +184,10 @@ Public Class frmUpdater
             Next
         Catch ex As Exception
             LastError = True
-            ListView1.Items(count).StateImageIndex = 1
-            MsgBox(Err.Description, MsgBoxStyle.SystemModal)
+            OnUI(Me, Sub() ListView1.Items(count).StateImageIndex = 1)
+            OnUI(Me, Sub() MsgBox(ex.Message, MsgBoxStyle.SystemModal))
         Finally
-            Me.Cursor = Cursors.Default
+            OnUI(Me, Sub() Me.Cursor = Cursors.Default)
         End Try
         'All files downloaded
         If Not LastError Then
@@ -189,17 +202,17 @@ Public Class frmUpdater
             startInfo.Verb = "runas"
             Try
                 Dim exeProcess As Process = System.Diagnostics.Process.Start(startInfo)
-            Catch
-                MsgBox("StartCopy: " & Err.Description, MsgBoxStyle.SystemModal)
+            Catch ex As Exception
+                OnUI(Me, Sub() MsgBox("StartCopy: " & ex.Message, MsgBoxStyle.SystemModal))
             End Try
             'macht die arbeit
-            ToolStripStatusLabel1.Text = txFinish
-            ToolStripStatusLabel1.BackColor = Drawing.Color.Yellow
+            OnUI(Me, Sub() ToolStripStatusLabel1.Text = txFinish)
+            OnUI(Me, Sub() ToolStripStatusLabel1.BackColor = Drawing.Color.Yellow)
         Else
-            ToolStripStatusLabel1.Text = txCanceled
-            ToolStripStatusLabel1.BackColor = Drawing.Color.Yellow
+            OnUI(Me, Sub() ToolStripStatusLabel1.Text = txCanceled)
+            OnUI(Me, Sub() ToolStripStatusLabel1.BackColor = Drawing.Color.Yellow)
         End If
-        ButtonClose.Enabled = True
+        OnUI(Me, Sub() ButtonClose.Enabled = True)
     End Sub
 
     Private Sub LoadListview()
@@ -229,7 +242,7 @@ Public Class frmUpdater
                 xPath = ""
             End If
         Catch ex As Exception
-            MsgBox("GetDataPath: " & Err.Description, MsgBoxStyle.SystemModal)
+            OnUI(Me, Sub() MsgBox("GetDataPath: " & ex.Message, MsgBoxStyle.SystemModal))
             xPath = ""
         End Try
         Return xPath
@@ -251,6 +264,7 @@ Public Class frmUpdater
             Else : Return False
             End If
         Catch ex As Exception
+            OnUI(Me, Sub() MsgBox("DownloadXml: " & ex.Message, MsgBoxStyle.SystemModal))
             Return False
         End Try
     End Function

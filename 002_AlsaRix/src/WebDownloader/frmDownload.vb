@@ -26,20 +26,20 @@ Namespace Global.WebDownloader
                             Dim Buffer(8191) As Byte
                             Dim Count As Integer = Source.Read(Buffer, 0, Buffer.Length)
                             Dim Done As Long = 0
-                            LabelFile.Text = Url
+                            BribeRel.CommonFunctions.OnUI(Me, Sub() LabelFile.Text = Url)
                             Do While Count > 0
                                 If Me.DialogResult = DialogResult.Cancel Then Exit Do
                                 Dest.Write(Buffer, 0, Count)
                                 Done += Count
                                 ' An unknown length (-1) keeps the bar empty.
-                                If Response.ContentLength > 0 Then ProgressBar1.Value = CInt(100 * Done / Response.ContentLength)
+                                If Response.ContentLength > 0 Then BribeRel.CommonFunctions.OnUI(Me, Sub() ProgressBar1.Value = CInt(100 * Done / Response.ContentLength))
                                 Count = Source.Read(Buffer, 0, Buffer.Length)
                             Loop
                         End Using
                     End Using
                     If Me.DialogResult <> DialogResult.Cancel Then Return Target
                 Catch ex As Exception
-                    LabelFile.Text = ex.Message
+                    BribeRel.CommonFunctions.OnUI(Me, Sub() LabelFile.Text = ex.Message)
                 End Try
                 If IO.File.Exists(Target) Then IO.File.Delete(Target)
             Next
