@@ -47,7 +47,7 @@ Public Class frmCopy
         Translate = New transLang
         RsXml = New DataSet("RsXml")
         Dim setupPath As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\CALDATEC\SetupAssistant"
-        Dim Lng As Int16 = 4 'this sets the defaultlanguage! 1=DE 2=EN
+        Dim Lng As Int16 = 4 'this sets the defaultlanguage! a column of the language file; 0 to 2 are ID, Module and Component
         Try
             Dim RegLng As String = basRegistry.read_value(basRegistry.RegistryRoot.CurrentUser, "Software\CALDATEC\Translations\Language")
             If RegLng <> "" Then
@@ -102,8 +102,12 @@ Public Class frmCopy
     Private Sub PrepareUpdate(ByVal RegKey As String)
         AppPath = basRegistry.read_value(basRegistry.RegistryRoot.LocalMachine, RegPath & RegKey & "\InstallLocation")
         If AppPath = "" Then
-            Dim FiSys As New FileInfo(basRegistry.read_value(basRegistry.RegistryRoot.LocalMachine, RegPath & RegKey & "\Readme"))
-            AppPath = FiSys.DirectoryName & "\"
+            Try
+                Dim FiSys As New FileInfo(basRegistry.read_value(basRegistry.RegistryRoot.LocalMachine, RegPath & RegKey & "\Readme"))
+                AppPath = FiSys.DirectoryName & "\"
+            Catch ex As Exception
+                ExitMe()
+            End Try
         End If
 
         Dim DataPath As String = GetDataPath()
@@ -125,7 +129,12 @@ Public Class frmCopy
         If DataPath = "" Then DataPath = AppPath
 
         Dim xPath As String = TmpPfad & "FileContent.xml"
-        RsXml.ReadXml(xPath)
+        Try
+            RsXml.ReadXml(xPath)
+        Catch ex As Exception
+            MsgBox(Err.Description, MsgBoxStyle.SystemModal)
+            ExitMe()
+        End Try
         DoUpdate(DataPath)
 
     End Sub
@@ -134,9 +143,9 @@ Public Class frmCopy
         Dim cntStep As Integer = 0
         Dim AddPharma As Boolean = False
         Dim maxStep As Integer = RsXml.Tables(0).Rows.Count
-        ProgressBar1.Maximum = maxStep
-        ProgressBar1.Step = 1
-        ProgressBar1.Value = 0
+        OnUI(Me, Sub() ProgressBar1.Maximum = maxStep)
+        OnUI(Me, Sub() ProgressBar1.Step = 1)
+        OnUI(Me, Sub() ProgressBar1.Value = 0)
         Try
             For Each aRow As DataRow In RsXml.Tables(0).Rows()
                 Dim ItmTmp As String = TmpPfad & Replace(aRow.Item("Filename"), "/", "\")
@@ -159,6 +168,7 @@ Public Class frmCopy
             Next
         Catch ex As Exception
             MsgBox("A: " & Err.Description, MsgBoxStyle.SystemModal)
+            ExitMe()
         End Try
 
         'Start: close any program
@@ -220,7 +230,7 @@ Public Class frmCopy
                 If Not IsInsideFolder(BaseTMP, FileTMP) Then
                     hasError = True
                     cntStep = cntStep + 1
-                    ProgressBar1.Value = cntStep
+                    OnUI(Me, Sub() ProgressBar1.Value = cntStep)
                     Continue For
                 End If
                 Dim FiSys As New FileInfo(FileTMP)
@@ -276,12 +286,12 @@ Public Class frmCopy
                     End Try
                 End If
                 cntStep = cntStep + 1
-                ProgressBar1.Value = cntStep
+                OnUI(Me, Sub() ProgressBar1.Value = cntStep)
             Next
-            Me.Cursor = Cursors.Default
+            OnUI(Me, Sub() Me.Cursor = Cursors.Default)
         Catch ex As Exception
             hasError = True
-            Me.Cursor = Cursors.Default
+            OnUI(Me, Sub() Me.Cursor = Cursors.Default)
             MsgBox("D: " & Err.Description, MsgBoxStyle.SystemModal)
         End Try
         Thread.Sleep(300)
@@ -316,7 +326,7 @@ Public Class frmCopy
             MsgBox(txErr, MsgBoxStyle.SystemModal, "Update")
         End If
 
-        Me.Close()
+        OnUI(Me, AddressOf Me.Close)
         End
 
     End Sub
@@ -356,7 +366,7 @@ Public Class frmCopy
 
     Private Sub ExitMe()
         MsgBox("ExitMe: " & txErr, MsgBoxStyle.SystemModal, "Update")
-        Me.Close()
+        OnUI(Me, AddressOf Me.Close)
         End
     End Sub
 
