@@ -32,7 +32,8 @@ Public Class AntStarterTests
     End Sub
 
     ''' <summary>
-    ''' A download that fails is reported and the starter ends without starting anything.
+    ''' A download that fails is reported and the starter ends without starting anything; when not
+    ''' installed, the update.exe that an earlier start left is not run again.
     ''' </summary>
     Public Shared Sub TestFailedDownloadIsReported()
         SetValue(Registry.CurrentUser, "Software\CALDATEC\SetupAssistant", "UpdateUrl", "http://127.0.0.1:9")
@@ -40,6 +41,12 @@ Public Class AntStarterTests
         Dim Output As String = RunProgram("AntStarter.exe", "")
         Check(Output.Contains("MSGBOX") And Not Output.Contains("TIMEOUT"), Output)
         Check(EndProcesses("CALDATEC Config Assistant.exe").Count = 0, "nothing started")
+        Registry.LocalMachine.DeleteSubKeyTree(AssistantKey)
+        IO.File.Copy(Stubs & "/updateserver/fileconnect/update.exe", IO.Path.GetTempPath() & "update.exe", True)
+        IO.File.Delete(IO.Path.GetTempPath() & "update.exe.log")
+        Output = RunProgram("AntStarter.exe", "")
+        Check(Output.Contains("MSGBOX") And Not Output.Contains("TIMEOUT"), Output)
+        Check(Not IO.File.Exists(IO.Path.GetTempPath() & "update.exe.log"), "old update.exe not run")
     End Sub
 
 End Class

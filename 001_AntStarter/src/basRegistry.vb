@@ -45,12 +45,12 @@ Module basRegistry
 
         ' Read the value requested - if it fails then return the default
         objValue = objSubkey.GetValue(strValue)
+        ' Close the Key
+        objSubkey.Close()
         If IsNothing(objValue) = True Then
             ' The value wasn't found - Return the default
             Return strDefault
         End If
-        ' Close the Key
-        objSubkey.Close()
         Return objValue
     End Function
 End Module

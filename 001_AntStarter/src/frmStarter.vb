@@ -10,7 +10,7 @@ Public Class frmStarter
         Dim sXmlFile As String = "MBA12Setup.xml"
         Url = basRegistry.read_value(RegistryRoot.CurrentUser, "Software\CALDATEC\SetupAssistant", "", "UpdateUrl")
         If Url = "" Then
-            Url = "http://update.caldatec.example"
+            Url = "https://update.caldatec.example"
         End If
 
         Try
@@ -22,9 +22,15 @@ Public Class frmStarter
             Dim sFileDownload As String = Url & "/fileconnect/" & "update.exe"
             Dim sTmpPath As String = System.IO.Path.GetTempPath
             Dim sTmp As String = sTmpPath & "\update.exe"
-            My.Computer.Network.DownloadFile(sFileDownload, sTmp)
+            Try
+                ' DownloadFile does not overwrite the update.exe of an earlier start, and that one is not run again.
+                System.IO.File.Delete(sTmp)
+                My.Computer.Network.DownloadFile(sFileDownload, sTmp)
+            Catch ex As Exception
+                MsgBox(Err.Description, MsgBoxStyle.SystemModal)
+            End Try
             If System.IO.File.Exists(sTmp) Then
-                Shell(sTmp, AppWinStyle.NormalFocus, True)
+                Shell("""" & sTmp & """", AppWinStyle.NormalFocus, True)
             End If
         End If
         If System.IO.File.Exists(Application.StartupPath & "\" & "Cfg_Updater.exe") Then
@@ -47,7 +53,7 @@ Public Class frmStarter
                 Try
                     Shell("""" & AppPath & "CALDATEC Config Assistant.exe" & """ " & """" & sAssFile & """", AppWinStyle.NormalFocus)
                 Catch ex As Exception
-
+                    MsgBox(txNoAssistant, MsgBoxStyle.SystemModal)
                 End Try
             Else
                 Dim sFileDownload As String = Url & "/fileconnect/" & sXmlFile
