@@ -38,7 +38,7 @@ Public Class frmMain
     ''' The counter i is shown in the error message so a failure can be traced to the block it
     ''' happened in.
     ''' </summary>
-    Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Translate = New BribeRel.transLang
         Dim i As Integer = 1
         Try
@@ -116,7 +116,7 @@ Public Class frmMain
         If auto = True Then If ListView1.Items.Count > Item Then ListView1.Items(Item).Selected = True
     End Sub
 
-    Private Sub ProgressBar1_Click(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ProgressBar1.MouseDown
+    Private Sub ProgressBar1_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ProgressBar1.MouseDown
         If e.Button = Windows.Forms.MouseButtons.Right Then Login()
     End Sub
 

@@ -274,7 +274,7 @@ Public Class frmUpdater
         MyBase.Dispose()
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmUpdater_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Translate = New transLang
         TmpPfad = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\CALDATEC\UpdateTemp\"
         Try
