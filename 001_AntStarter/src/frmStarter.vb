@@ -37,21 +37,21 @@ Public Class frmStarter
             Shell(Application.StartupPath & "\" & "Cfg_Updater.exe", AppWinStyle.NormalFocus, True)
         End If
         Dim i As Integer = 0
-        Dim sAssFile As String
+        Dim sSetupFile As String
         Dim sAppPath As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\CALDATEC\SetupAssistant"
         IO.Directory.CreateDirectory(sAppPath)
         'Check if the setup file is in the current directory
         If System.IO.File.Exists(Application.StartupPath & "\" & sXmlFile) Then
-            sAssFile = Application.StartupPath & "\" & sXmlFile
+            sSetupFile = Application.StartupPath & "\" & sXmlFile
         Else
-            sAssFile = sAppPath & "\" & sXmlFile
+            sSetupFile = sAppPath & "\" & sXmlFile
         End If
 
         While True
             'Check if the setup file exists
-            If System.IO.File.Exists(sAssFile) Then
+            If System.IO.File.Exists(sSetupFile) Then
                 Try
-                    Shell("""" & AppPath & "CALDATEC Config Assistant.exe" & """ " & """" & sAssFile & """", AppWinStyle.NormalFocus)
+                    Shell("""" & AppPath & "CALDATEC Config Assistant.exe" & """ " & """" & sSetupFile & """", AppWinStyle.NormalFocus)
                 Catch ex As Exception
                     MsgBox(txNoAssistant, MsgBoxStyle.SystemModal)
                 End Try
@@ -60,7 +60,7 @@ Public Class frmStarter
                 Try
 
                     'Download the setup file
-                    My.Computer.Network.DownloadFile(sFileDownload, sAssFile)
+                    My.Computer.Network.DownloadFile(sFileDownload, sSetupFile)
                 Catch ex As Exception
                     MsgBox(Err.Description, MsgBoxStyle.SystemModal)
                     Exit While

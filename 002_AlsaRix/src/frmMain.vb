@@ -420,11 +420,11 @@ SetLanguage:
     ''' read failure counts as not installed.
     ''' </summary>
     Private Function FindApp(ByVal I As Integer) As Boolean
-        Dim keyUnstall As String = "Software\Microsoft\Windows\CurrentVersion\Uninstall\"
+        Dim keyUninstall As String = "Software\Microsoft\Windows\CurrentVersion\Uninstall\"
         Dim keyApp As String = CType(RsXml.Tables(0).Rows(I)(6), String)
         Dim installedVersion As String = ""
         Try
-            installedVersion = read_value(RegistryRoot.LocalMachine, (keyUnstall & keyApp & "\DisplayVersion"))
+            installedVersion = read_value(RegistryRoot.LocalMachine, (keyUninstall & keyApp & "\DisplayVersion"))
         Catch ex As Exception
         End Try
         If installedVersion <> "" Then
@@ -435,11 +435,11 @@ SetLanguage:
     End Function
 
     Private Function FindAppByKey(ByVal RegKey As String) As Boolean
-        Dim keyUnstall As String = "Software\Microsoft\Windows\CurrentVersion\Uninstall\"
+        Dim keyUninstall As String = "Software\Microsoft\Windows\CurrentVersion\Uninstall\"
         Dim keyApp As String = RegKey
         Dim installedVersion As String = ""
         Try
-            installedVersion = read_value(RegistryRoot.LocalMachine, (keyUnstall & keyApp & "\DisplayVersion"))
+            installedVersion = read_value(RegistryRoot.LocalMachine, (keyUninstall & keyApp & "\DisplayVersion"))
         Catch ex As Exception
         End Try
         If installedVersion <> "" Then

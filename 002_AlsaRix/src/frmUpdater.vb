@@ -65,16 +65,16 @@ Public Class frmUpdater
             If File.Exists(InfoFi) Then
                 Dim Reader As ANT_INI.Files.IniReader = New ANT_INI.Files.IniReader(InfoFi)
                 Reader.Section = "Version"
-                Dim xVers As String = ""
+                Dim AppDataVersion As String = ""
                 If DataPath = "" Then
                     xVersion = Reader.ReadString("AppData")
-                    xVers = xVersion
+                    AppDataVersion = xVersion
                 Else
-                    xVers = Reader.ReadString("AppData")
+                    AppDataVersion = Reader.ReadString("AppData")
                 End If
                 'Has a new AppData version?
-                If xVers <> "" Then
-                    DataPath = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\CALDATEC\" & xVers & "\"
+                If AppDataVersion <> "" Then
+                    DataPath = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\CALDATEC\" & AppDataVersion & "\"
                 End If
             End If
             If DataPath = "" Then

@@ -115,15 +115,15 @@ Public Class frmCopy
         If File.Exists(xIniPath) Then
             Dim IniF As New IniReader(xIniPath)
             IniF.Section = "Version"
-            Dim test As String = ""
+            Dim AppDataVersion As String = ""
             If DataPath = "" Then
                 xVersion = IniF.ReadString("AppData")
-                test = xVersion
+                AppDataVersion = xVersion
             Else
-                test = IniF.ReadString("AppData")
+                AppDataVersion = IniF.ReadString("AppData")
             End If
 
-            If test <> "" Then DataPath = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\CALDATEC\" & test & "\"
+            If AppDataVersion <> "" Then DataPath = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\CALDATEC\" & AppDataVersion & "\"
         End If
 
         If DataPath = "" Then DataPath = AppPath
@@ -155,9 +155,9 @@ Public Class frmCopy
                     Dim lTime As Date = fInfo.LastWriteTime
                     Dim SOLL_Size As Long = aRow.Item("Size")
                     Dim Soll_Date As Date = aRow.Item("ChangeDate")
-                    Dim SizeTest = Soll_Date - lTime
+                    Dim TimeDiff = Soll_Date - lTime
                     Dim DiffSize As Long = Math.Abs(AktSize - SOLL_Size)
-                    If DiffSize > 1 Or SizeTest.TotalSeconds > 20 Then
+                    If DiffSize > 1 Or TimeDiff.TotalSeconds > 20 Then
                         MsgBox(txDifferent & " - " & ItmTmp, MsgBoxStyle.SystemModal)
                         ExitMe()
 
@@ -175,12 +175,12 @@ Public Class frmCopy
         Try
             For Each aRow As DataRow In RsXml.Tables(0).Rows()
                 Dim ItmTmp As String = Replace(aRow.Item("Filename"), "/", "\")
-                Dim FileTMP As String = AppPath & ItmTmp
-                If File.Exists(FileTMP) And ItmTmp <> "ANT_Updater.exe" Then
-                    Dim fiTmp As New FileInfo(FileTMP)
+                Dim TargetFile As String = AppPath & ItmTmp
+                If File.Exists(TargetFile) And ItmTmp <> "ANT_Updater.exe" Then
+                    Dim fiTarget As New FileInfo(TargetFile)
                     Try
-                        If fiTmp.Extension = ".exe" AndAlso IsInsideFolder(AppPath, FileTMP) Then
-                            Dim pros() As System.Diagnostics.Process = System.Diagnostics.Process.GetProcessesByName(Mid(fiTmp.Name, 1, fiTmp.Name.IndexOf(fiTmp.Extension)))
+                        If fiTarget.Extension = ".exe" AndAlso IsInsideFolder(AppPath, TargetFile) Then
+                            Dim pros() As System.Diagnostics.Process = System.Diagnostics.Process.GetProcessesByName(Mid(fiTarget.Name, 1, fiTarget.Name.IndexOf(fiTarget.Extension)))
                             If pros.Length > 0 Then
                                 For i As Integer = 0 To pros.Length - 1
                                     pros(i).Kill()
@@ -206,38 +206,38 @@ Public Class frmCopy
 
             For Each aRow As DataRow In RsXml.Tables(0).Rows()
                 Dim ItmTmp As String = Replace(aRow.Item("Filename"), "/", "\")
-                Dim FileTMP As String = AppPath & ItmTmp
+                Dim TargetFile As String = AppPath & ItmTmp
                 Dim FileOri As String = ItmTmp
                 If ItmTmp.LastIndexOf("\") > -1 Then FileOri = Mid(ItmTmp, ItmTmp.LastIndexOf("\") + 2)
                 Dim FileNew As String = TmpPfad & FileOri
-                Dim TmpFileDir As String = CType(aRow.Item("Filename"), String)
-                Dim BaseTMP As String = AppPath
-                If Mid(TmpFileDir, 1, 2) = "D$" Then
-                    FileTMP = DataPath & Mid(Replace(TmpFileDir, "/", "\"), 3)
-                    BaseTMP = DataPath
+                Dim Filename As String = CType(aRow.Item("Filename"), String)
+                Dim TargetFolder As String = AppPath
+                If Mid(Filename, 1, 2) = "D$" Then
+                    TargetFile = DataPath & Mid(Replace(Filename, "/", "\"), 3)
+                    TargetFolder = DataPath
                     AddPharma = True
-                ElseIf Mid(TmpFileDir, 1, 2) = "X$" Then
+                ElseIf Mid(Filename, 1, 2) = "X$" Then
                     Dim DefaultPath As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\CALDATEC\"
-                    FileTMP = DefaultPath & Mid(Replace(TmpFileDir, "/", "\"), 3)
-                    BaseTMP = DefaultPath
+                    TargetFile = DefaultPath & Mid(Replace(Filename, "/", "\"), 3)
+                    TargetFolder = DefaultPath
                     AddPharma = True
-                ElseIf Mid(TmpFileDir, TmpFileDir.Length - 1, 2) = ".$" Then
-                    FileTMP = Mid(FileTMP, 1, FileTMP.Length - 2)
+                ElseIf Mid(Filename, Filename.Length - 1, 2) = ".$" Then
+                    TargetFile = Mid(TargetFile, 1, TargetFile.Length - 2)
                     AddPharma = False
                 Else
                     AddPharma = False
                 End If
-                If Not IsInsideFolder(BaseTMP, FileTMP) Then
+                If Not IsInsideFolder(TargetFolder, TargetFile) Then
                     hasError = True
                     cntStep = cntStep + 1
                     OnUI(Me, Sub() ProgressBar1.Value = cntStep)
                     Continue For
                 End If
-                Dim FiSys As New FileInfo(FileTMP)
+                Dim FiSys As New FileInfo(TargetFile)
                 Dim FolTmp As New DirectoryInfo(FiSys.DirectoryName)
                 If Not FolTmp.Exists Then FolTmp.Create()
-                If File.Exists(FileTMP) And File.Exists(FileNew) Then
-                    Dim fInfoA As New FileInfo(FileTMP)
+                If File.Exists(TargetFile) And File.Exists(FileNew) Then
+                    Dim fInfoA As New FileInfo(TargetFile)
                     Dim attribute As FileAttribute = File.GetAttributes(fInfoA.FullName)
                     If (attribute And FileAttribute.ReadOnly) = FileAttribute.ReadOnly Then
                         File.SetAttributes(fInfoA.FullName, attribute - FileAttribute.ReadOnly)
@@ -247,11 +247,11 @@ Public Class frmCopy
                         MsgBox(txProtected, MsgBoxStyle.SystemModal)
                     End If
                     Try
-                        File.Delete(FileTMP)
+                        File.Delete(TargetFile)
                     Catch ex As Exception
                         MsgBox(txProtected, MsgBoxStyle.SystemModal)
                         Try
-                            File.Delete(FileTMP)
+                            File.Delete(TargetFile)
                         Catch ex2 As Exception
                             MsgBox(Err.Description, MsgBoxStyle.SystemModal)
                         End Try
@@ -261,17 +261,17 @@ Public Class frmCopy
                 End If
                 If File.Exists(FileNew) Then
                     Try
-                        File.Copy(FileNew, FileTMP)
-                        Dim fOne As New FileInfo(FileTMP)
+                        File.Copy(FileNew, TargetFile)
+                        Dim fOne As New FileInfo(TargetFile)
                         Dim fTwo As New FileInfo(FileNew)
                         Thread.Sleep(200)
                         Dim Diff1 = Math.Abs(fTwo.Length - fOne.Length)
                         If Diff1 > 2 Then
-                            File.Delete(FileTMP)
+                            File.Delete(TargetFile)
                             Thread.Sleep(300)
-                            File.Copy(FileNew, FileTMP)
+                            File.Copy(FileNew, TargetFile)
                             Thread.Sleep(100)
-                            Dim fOne2 As New FileInfo(FileTMP)
+                            Dim fOne2 As New FileInfo(TargetFile)
                             Dim fTwo2 As New FileInfo(FileNew)
                             Dim Diff2 = Math.Abs(fTwo2.Length - fOne2.Length)
                             If Diff2 > 2 Then

@@ -100,11 +100,11 @@ Public Class transLang
     ''' </summary>
     Private Sub MyLanguage(Optional ByVal C1 As Object = Nothing)
         'show actual translation file
-        Dim hmp As String
-        hmp = xmlPath   'path of actual displayed file
+        Dim DisplayedPath As String
+        DisplayedPath = xmlPath   'path of actual displayed file
         ' Init overwrites L with its Lang argument, so the displayed column is saved here and
         ' handed back in the second pass.
-        Dim hmpL As Integer = L
+        Dim DisplayedL As Integer = L
         If C1 Is Nothing Then C1 = Me
         xmlPath = ""    'ensure to use language related standard setup file (Language.xml) from getXmlRecordset
         RsXml = Nothing
@@ -122,10 +122,10 @@ Public Class transLang
         ' Combo entry i maps to column i + 3, so column 3 (Original) is entry 0. myLang must lie
         ' within this file's columns, or setting SelectedIndex throws.
         ComboLanguage.SelectedIndex = myLang - 3
-        xmlPath = hmp   'restet to comparing actual displayed file
+        xmlPath = DisplayedPath   'reset to the actual displayed file
         RsXml = Nothing
         RsXml = New DataSet("RsXml")
-        L = hmpL
+        L = DisplayedL
         Init(L)        'load backup language file
     End Sub
 
@@ -400,9 +400,9 @@ Public Class transLang
             If fieldInfos(I).FieldType.FullName = "System.String" Then
                 CompName = fieldInfos(I).Name
                 CaptionName = CStr(fieldInfos(I).GetValue(myform))
-                Dim hmp As String = EditRow_Variants(Mod1, CompName, CaptionName)
-                If hmp <> "" Then
-                    fieldInfos(I).SetValue(myform, hmp)
+                Dim Translated As String = EditRow_Variants(Mod1, CompName, CaptionName)
+                If Translated <> "" Then
+                    fieldInfos(I).SetValue(myform, Translated)
                 End If
             End If
         Next
@@ -601,8 +601,7 @@ Public Class transLang
                                         Mod2 = Prog.GetType.Name & "." & ts.Name
                                         If Not (ts.Parent Is Nothing) Then
                                             If Not (ts.Parent.Parent Is Nothing) Then
-                                                Dim TB3 As String = ts.Parent.Parent.Name
-                                                Mod2 = Prog.GetType.Name & "." & TB3 & "." & ts.Name
+                                                Mod2 = Prog.GetType.Name & "." & ts.Parent.Parent.Name & "." & ts.Name
                                             End If
                                         End If
                                     Catch ex As Exception
@@ -626,8 +625,7 @@ Public Class transLang
                                         Mod2 = Prog.GetType.Name & "." & ts.Name
                                         If Not (ts.Parent Is Nothing) Then
                                             If Not (ts.Parent.Parent Is Nothing) Then
-                                                Dim TB3 As String = ts.Parent.Parent.Name
-                                                Mod2 = Prog.GetType.Name & "." & TB3 & "." & ts.Name
+                                                Mod2 = Prog.GetType.Name & "." & ts.Parent.Parent.Name & "." & ts.Name
                                             End If
                                         End If
                                     Catch ex As Exception
@@ -654,8 +652,7 @@ Public Class transLang
                                         Mod2 = Prog.GetType.Name & "." & ts.Name
                                         If Not (ts.Parent Is Nothing) Then
                                             If Not (ts.Parent.Parent Is Nothing) Then
-                                                Dim TB3 As String = ts.Parent.Parent.Name
-                                                Mod2 = Prog.GetType.Name & "." & TB3 & "." & ts.Name
+                                                Mod2 = Prog.GetType.Name & "." & ts.Parent.Parent.Name & "." & ts.Name
                                             End If
                                         End If
                                     Catch ex As Exception
@@ -831,10 +828,10 @@ Public Class transLang
             Dim Found As Boolean = False
             For I = 1 To RsXml.Tables(0).Rows.Count - 1
                 r = RsXml.Tables(0).Rows(I)
-                Dim AAA As Integer = CInt(r(0))
+                Dim RowID As Integer = CInt(r(0))
                 Found = False
                 For J = 0 To Idx - 1
-                    If AAA = Found1(J) Then
+                    If RowID = Found1(J) Then
                         Found = True
                         Exit For
                     End If
