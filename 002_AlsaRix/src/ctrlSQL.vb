@@ -33,8 +33,6 @@ Public Class ctrlSQL
 
         If frmMain.ListView1.SelectedItems.Count > 0 Then
 
-            Dim itm As ListViewItem = Nothing
-            itm = frmMain.ListView1.SelectedItems(0)
             TextBox1.Text = frmMain.RsXml.Tables(0).Rows(ARow).Item(5)
 
         Else
@@ -213,13 +211,11 @@ Public Class ctrlSQL
         Try
             ' Columns 11 and 10 hold the button captions; the designer text stays if they are
             ' absent.
-            Dim Btn_txt2 As String = frmMain.RsXml.Tables(0).Rows(ARow).Item(11)
-            Button2.Text = Btn_txt2
+            Button2.Text = frmMain.RsXml.Tables(0).Rows(ARow).Item(11)
         Catch ex As Exception
         End Try
         Try
-            Dim Btn_txt3 As String = frmMain.RsXml.Tables(0).Rows(ARow).Item(10)
-            Button3.Text = Btn_txt3
+            Button3.Text = frmMain.RsXml.Tables(0).Rows(ARow).Item(10)
         Catch ex As Exception
         End Try
         '----------------------------------------------------------
@@ -230,8 +226,6 @@ Public Class ctrlSQL
             ' The Jet 4.0 provider is 32-bit only, so in a 64-bit process the MDB option is shown
             ' only when column 18 is 1.
             If Item64bit = False OrElse frmMain.RsXml.Tables(0).Rows(ARow).Item(18).ToString = "1" Then
-                Dim XX As DataRow = frmMain.RsXml.Tables(0).Rows(ARow)
-
                 Button3.Visible = True
             Else
                 Button3.Visible = False

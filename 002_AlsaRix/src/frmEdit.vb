@@ -26,7 +26,7 @@ Public Class frmEdit
     Private Sub btOK_Click(sender As Object, e As EventArgs) Handles btOK.Click
         Try
             For Each gr As DataGridViewRow In DataGridView1.Rows
-                Dim Value As String = CStr(gr.Cells(1).Value & "")
+                Dim Value As String = gr.Cells(1).Value & ""
                 If Value = "" And Row.Table.Columns(gr.Cells(0).Value).DataType IsNot GetType(String) Then
                     Row(gr.Cells(0).Value) = DBNull.Value
                 Else

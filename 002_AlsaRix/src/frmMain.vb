@@ -234,12 +234,11 @@ SetLanguage:
         If editLock = 1 Then ListView1.Enabled = False
         Dim Lang As Integer = RsXml.Tables(0).Rows(0)(15)
         If Lang = 0 Then Lang = 4                   'Default: English
-        Dim Path As String = dataPath
         ' The language files are read from dataPath, one per form.
-        Translate.Init(Lang, Me, Path & "\lngMain.xml")
-        Translate.Init(Lang, frmSQLServer, Path & "\lngSqlS.xml")
-        Translate.Init(Lang, frmSQLLogin, Path & "\lngSqlL.xml")
-        Translate.Init(Lang, frmUnzip, Path & "\lngUnzip.xml")
+        Translate.Init(Lang, Me, dataPath & "\lngMain.xml")
+        Translate.Init(Lang, frmSQLServer, dataPath & "\lngSqlS.xml")
+        Translate.Init(Lang, frmSQLLogin, dataPath & "\lngSqlL.xml")
+        Translate.Init(Lang, frmUnzip, dataPath & "\lngUnzip.xml")
         Refresh()
         dataPath = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\CALDATEC\SetupAssistant"
         Try
@@ -519,9 +518,6 @@ SetLanguage:
 #Region "ListView1"
     Private Sub ListView1_Edit(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView1.DoubleClick
         If EditMode = True Then
-            Dim item As ListViewItem = ListView1.SelectedItems.Item(0)
-            Dim row As Integer = ListView1.SelectedItems.Item(0).Index + 1
-            Dim i As Object = RsXml.Tables(0).Rows(row)(2)      'Title
             Dim iX As Integer = ListView1.SelectedItems.Item(0).Index
             frmEdit.ShowDialog()
             ListView1.Items(iX).Selected = True
@@ -536,7 +532,6 @@ SetLanguage:
     ''' no page, and errors leave the page unchanged.
     ''' </summary>
     Private Sub ListView1_ItemActivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView1.ItemActivate
-        Dim item As ListViewItem = ListView1.SelectedItems.Item(0)
         Dim i As Integer = CType(ListView1.SelectedItems.Item(0).Tag, Integer)
         Try
             Label1.Text = RsXml.Tables(0).Rows(i)(4)        'Help

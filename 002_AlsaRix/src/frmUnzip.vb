@@ -54,7 +54,6 @@ Public Class frmUnzip
     Public Sub ExtractArchive(ByVal zipFilename As String, ByVal ExtractDir As String)
         Dim s As ZipInputStream
         Dim OutFileStream As FileStream = Nothing
-        Dim buffer As Integer = 1
         Dim TEntry As ZipEntry
 
         Me.Text = "UnZip " & zipFilename

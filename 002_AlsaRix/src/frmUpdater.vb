@@ -148,8 +148,7 @@ Public Class frmUpdater
 
                 If File.Exists(AppFi) Then
                     Dim fi As New FileInfo(AppFi)
-                    Dim fiUpdate As New FileInfo(AppFi)
-                    If (Convert.ToDateTime(dr.Item("ChangeDate")) - fiUpdate.LastWriteTime).TotalMinutes > 10 Or force Then
+                    If (Convert.ToDateTime(dr.Item("ChangeDate")) - fi.LastWriteTime).TotalMinutes > 10 Or force Then
                         If Not File.Exists(UpdateFi) Then
                             UpdateFi = downloader.PushDownload(DwnldFi, TmpPfad, 3, False)
                         End If
@@ -191,17 +190,15 @@ Public Class frmUpdater
         End Try
         'All files downloaded
         If Not LastError Then
-            Dim startfile As String = ""
-            ' Mono takes the folder of a started program from its path, which a backslash hides.
-            startfile = IO.Path.Combine(Application.StartupPath, "ANT_Updater.exe")
             Dim startInfo As New ProcessStartInfo
             startInfo.UseShellExecute = True
             startInfo.WorkingDirectory = Environment.CurrentDirectory
-            startInfo.FileName = startfile
+            ' Mono takes the folder of a started program from its path, which a backslash hides.
+            startInfo.FileName = IO.Path.Combine(Application.StartupPath, "ANT_Updater.exe")
             startInfo.Arguments = RegKey
             startInfo.Verb = "runas"
             Try
-                Dim exeProcess As Process = System.Diagnostics.Process.Start(startInfo)
+                System.Diagnostics.Process.Start(startInfo)
             Catch ex As Exception
                 OnUI(Me, Sub() MsgBox("StartCopy: " & ex.Message, MsgBoxStyle.SystemModal))
             End Try
@@ -294,7 +291,7 @@ Public Class frmUpdater
             Dim xLang As String = read_value(RegistryRoot.CurrentUser, "Software\CALDATEC\Translations\Language")
             If xLang <> "" Then
                 Dim LngSel As Int16 = Convert.ToInt16(xLang)
-                If LngSel > CInt(2) Then Lng = LngSel
+                If LngSel > 2 Then Lng = LngSel
             End If
         Catch ex As Exception
 

@@ -210,7 +210,7 @@ Public Class frmCopy
                 Dim FileOri As String = ItmTmp
                 If ItmTmp.LastIndexOf("\") > -1 Then FileOri = Mid(ItmTmp, ItmTmp.LastIndexOf("\") + 2)
                 Dim FileNew As String = TmpPfad & FileOri
-                Dim Filename As String = CType(aRow.Item("Filename"), String)
+                Dim Filename As String = aRow.Item("Filename")
                 Dim TargetFolder As String = AppPath
                 If Mid(Filename, 1, 2) = "D$" Then
                     TargetFile = DataPath & Mid(Replace(Filename, "/", "\"), 3)

@@ -376,13 +376,13 @@ Public Class transLang
         Dim t As Type = Nothing
         Dim Mod1 As String = ""
         If TypeOf (myform) Is Form Then
-            t = CType(myform, Form).GetType
+            t = myform.GetType
             ' For a Form, ToString gives "<full type name>, Text: <caption>". The part between the
             ' first dot and the first comma is kept, e.g. "App.frmMain, Text: Main" gives
             ' "frmMain".
             Mod1 = Mid(myform.ToString, InStr(myform.ToString, ".") + 1, InStr(myform.ToString, ",") - InStr(myform.ToString, ".") - 1)
         ElseIf TypeOf (myform) Is UserControl Then
-            t = CType(myform, UserControl).GetType
+            t = myform.GetType
             Mod1 = Mid(myform.ToString, InStr(myform.ToString, ".") + 1)
         Else
             Try
@@ -567,7 +567,6 @@ Public Class transLang
             'User Control
             Try
                 If TypeOf (Ctrl) Is UserControl Then
-                    Dim uc As UserControl = CType(Ctrl, UserControl)
                     SearchVariants(Ctrl)
                 End If
 
@@ -905,7 +904,6 @@ Public Class transLang
     ''' </summary>
     Private Sub mnuOwnTranslation_Click(sender As System.Object, e As System.EventArgs) Handles mnuOwnTrans.Click
         'Change to own translation
-        Dim s2 As String = "dummy"
         xmlPath = read_value(RegistryRoot.CurrentUser, "Software\CALDATEC\Translations\xmlPath")
 
         RsXml = Nothing
@@ -963,7 +961,6 @@ Public Class transLang
     Private Sub btnCopy_Click(sender As System.Object, e As System.EventArgs) Handles btnCopy.Click
         'Copy content of cell to new column
         Dim Col As Integer = 0
-        Dim zRow As Integer = 0
         Dim newCol As Integer = 0
         Col = DataGridView1.SelectedCells.Count
         If Col = 1 Then
